@@ -1,0 +1,61 @@
+#Region "Option"
+
+#End Region 'Option
+
+#Region "Import"
+
+#End Region 'Import
+
+#Region "Namespace"
+
+Namespace myCnvLib
+#End Region 'Namespace
+
+
+    Module mod_InvConvert_Ballon
+
+        ''' <summary>
+        ''' Sets every balloon on every sheet to oStyle and oLayer. Both must be set, because their
+        ''' names are read before the Try, so a failure there reaches the caller instead of
+        ''' Checkerror.
+        ''' </summary>
+        Sub CheckBallon(ByVal myCnv As myCnv, ByVal cText As String, ByVal oDoc As Inventor.DrawingDocument, ByVal oType As myCnv.ChkIdwStyle, ByVal oLayer As Inventor.Layer, ByVal oStyle As Inventor.Style)
+            Dim oSheet As Inventor.Sheet
+            Dim oAssy As Inventor.Balloons
+            Dim oEntity As Inventor.Balloon
+
+            myCnv.DebugMessage("", 0)
+            myCnv.DebugMessage(cText, 0)
+            myCnv.DebugMessage("", 0)
+
+            myCnv.DebugMessage("Default Style : " & oStyle.Name, 0)
+            myCnv.DebugMessage("Default Layer : " & oLayer.Name, 0)
+            myCnv.DebugMessage("", 0)
+            Try
+                For Each oSheet In oDoc.Sheets
+                    oAssy = oSheet.Balloons
+                    myCnv.DebugMessage("   Blatt : " & oSheet.Name, 0)
+                    For Each oEntity In oAssy
+                        myCnv.DebugMessage("      " & oEntity.Style.Name & " - " & oEntity.Layer.Name, 0)
+                        ' Compared by name only, so a different style object with the same name is
+                        ' left unchanged.
+                        If oEntity.Style.Name <> oStyle.Name Then
+                            myCnv.DebugMessage("      Stil gesetzt", 0)
+                            oEntity.Style = oStyle
+                        End If
+                        If oEntity.Layer.Name <> oLayer.Name Then
+                            myCnv.DebugMessage("      Layer gesetzt", 0)
+                            oEntity.Layer = oLayer
+                        End If
+                    Next
+                    myCnv.DebugMessage("  ", 0)
+                Next
+
+                myCnv.DebugMessage("Ready ", 0)
+            Catch ex As Exception
+                myLib.ErrorCommon.Checkerror(ex, 0)
+            End Try
+        End Sub
+
+    End Module
+End Namespace
