@@ -3,6 +3,8 @@
 ' objects that belong to a document keep their state in an element of the document's XML (XmlObject), so
 ' Document.Save writes everything that the code has set. This file holds the shared base classes.
 Imports System.Xml.Linq
+Imports System.Runtime.CompilerServices
+
 
 Namespace Inventor
 
@@ -45,6 +47,22 @@ Namespace Inventor
             Dim a = Node.Attribute(name)
             Return If(a Is Nothing, def, Boolean.Parse(a.Value))
         End Function
+
+        ''' <summary>
+        ''' Value of the attribute named after the calling property (enums by name, other values in the
+        ''' invariant culture); def when the attribute is missing.
+        ''' </summary>
+        Friend Function GetProp(Of T)(def As T, <CallerMemberName> Optional name As String = Nothing) As T
+            Dim a = Node.Attribute(name)
+            If a Is Nothing Then Return def
+            If GetType(T).IsEnum Then Return DirectCast([Enum].Parse(GetType(T), a.Value), T)
+            Return DirectCast(Convert.ChangeType(a.Value, GetType(T), Globalization.CultureInfo.InvariantCulture), T)
+        End Function
+
+        ''' <summary>Stores the value in the attribute named after the calling property.</summary>
+        Friend Sub SetProp(value As Object, <CallerMemberName> Optional name As String = Nothing)
+            SetValue(name, value)
+        End Sub
 
         ''' <summary>The first child element of that name, made when missing.</summary>
         Friend Function Child(name As String) As XElement

@@ -616,7 +616,7 @@ Namespace SpeedUp
                                                     ' remaining entries.
                                                     Select Case myKeyType
                                                         Case "U"
-                                                            myDocProp.Item(myPrpName, "", InvPropsCls.ValExpEnum.Expression) = itm(1)
+                                                            myDocProp.User(myPrpName, "", InvPropsCls.ValExpEnum.Expression) = itm(1)
                                                         Case "I"
                                                             Dim myStr As PropertiesForSummaryInformationEnum = [Enum].Parse(GetType(PropertiesForSummaryInformationEnum), myPrpName)
                                                             myDocProp.InvSum(myStr, InvPropsCls.ValExpEnum.Expression) = itm(1)

@@ -138,7 +138,7 @@ Module Tools
 
     If oInvDoc.DocumentType <> Inventor.DocumentTypeEnum.kPartDocumentObject Then Exit Sub
 
-    Dim ExTemp As New PropsCls(oInvDoc)
+    Dim ExTemp As New InvPropsCls(oInvDoc)
 
     Dim xmlDef As New myLib.xmlEditHelper(cConfig)
 

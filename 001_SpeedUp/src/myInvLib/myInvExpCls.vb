@@ -15,7 +15,7 @@ Namespace myInvLib
         Private _cParaFile As String = ""
         Private _lZippen As Boolean = False
         Private _lOkAndNoFile As Boolean = False
-        Private ReadOnly _myLog As SpeedUp.myLib.ClsLog
+        Private ReadOnly _myLog As myLib.ClsLog
         Private Const CLog As String = "InvExport"
 
         ''' <summary>
@@ -30,7 +30,7 @@ Namespace myInvLib
             ' again.
             _oInvApp.SilentOperation = True
 
-            _myLog = New SpeedUp.myLib.ClsLog(CLog)
+            _myLog = New myLib.ClsLog(CLog)
             _myLog.Log(CLog, "InvExport Parameter", "New with Document")
             _myLog.LogFile(CLog, "InvExport Parameter", _cQuelFile)
         End Sub

@@ -40,5 +40,25 @@ Public Module ErrorCommon
                 Return blnQuitAfterException
             End Function
 #End Region
+
+#Region "SendError"
+        ''' <summary>
+        ''' Fehlerbericht für Programmteile ohne eigene Fehlerbehandlung: zeigt den Fehler in
+        ''' frmMinDump und sendet den Bericht (clsSimplDump), wenn der Benutzer
+        ''' "Fehlerbericht senden" wählt.
+        ''' </summary>
+        Public Sub SendError(ByVal ex As Exception, ByVal eBereich As clsSimplDump.dump)
+                Dim oDump As New clsSimplDump(ex, eBereich)
+                Using frm As New frmMinDump()
+                    frm.Label2.Text = eBereich.ToString & " - " & ex.GetType().Name
+                    frm.Label3.Text = ex.Message
+                    frm.Label4.Text = ex.StackTrace
+                    ' Gefragt wird immer: "Fehlerbericht senden" oder "KEINEN Fehlerbericht senden".
+                    frm.bt_NurOKay.Visible = False
+                    frm.ShowDialog()
+                    If "OK".Equals(frm.Tag) Then oDump.Senden()
+                End Using
+            End Sub
+#End Region
 End Module
 End Namespace

@@ -229,7 +229,7 @@ Public Class MyPdfCls
             If frmDlg.rb_PartOnly.Checked Then cModus = "Nur Bauteile"
 
             myInvTools.SendToInfoWnd("ON")
-            myLog.WriteLog()
+            myLog.WriteLog(SiAuto.Main, Nothing)
 
             ' Keeps Inventor from showing dialogs while drawings are opened and exported
             ' unattended.
@@ -359,7 +359,7 @@ Public Class MyPdfCls
             ' exported, stamped with the head stamp and output, and no rows are processed.
             Dim bDeckblatt As Boolean = (oSheet.PartsLists.Count = 0)
 
-            myLog.WriteLog()
+            myLog.WriteLog(SiAuto.Main, Nothing)
 
             If bDeckblatt Then
 
@@ -1084,7 +1084,7 @@ Public Class MyPdfCls
         End If
 
         myInvTools.SendToInfoWnd("====")
-        myLog.WriteLog()
+        myLog.WriteLog(SiAuto.Main, Nothing)
     End Sub
 
     Private Function CheckForIdws(cFileName As String) As Boolean

@@ -17,7 +17,7 @@ Public Class frm_Select_Props
 
 #End Region
 
-    Public Sub New(ByRef myCfg As SpeedUp.myLib.myCfgCls)
+    Public Sub New(ByRef myCfg As myLib.myCfgCls)
 
         ' This call is required by the designer.
         InitializeComponent()

@@ -1,0 +1,40 @@
+Imports SpeedUp.myLib
+Imports SpeedUp.myPdfLib
+
+Public Class LibTests
+
+    <Fact>
+    Public Sub Config_WrittenSettingIsReadBackWithBackup()
+        Dim cFile As String = TestConfig.NewConfigFile()
+        Dim oCfg As New myCfgCls(eDeploy.RunNormal)
+        Assert.Equal(cFile, oCfg.FullXmlFileName)
+        Assert.False(oCfg.Inv.PdfMode)
+
+        oCfg.Inv.PdfMode = True
+        oCfg.save()
+
+        Assert.True(File.Exists(cFile & ".001"))
+        Assert.True(New myCfgCls(eDeploy.RunNormal).Inv.PdfMode)
+    End Sub
+
+    <Fact>
+    Public Sub Evaluator_FileNameTemplateWithFunctionAndVariable()
+        Dim oEval As New myEvaluator
+        AddHandler oEval.GetVariable, Sub(cName As String, ByRef oValue As Object)
+                                          If cName = "iam_name" Then oValue = "Baugruppe1"
+                                      End Sub
+
+        Assert.Equal("BG_Baugruppe1.pdf", oEval.Eval("ucase(""bg"") + ""_"" + iam_name + "".pdf"""))
+
+        Dim ex = Assert.ThrowsAny(Of Exception)(Function() oEval.Eval("ucase(""bg"" + iam_name"))
+        Assert.StartsWith("Fehler im Ausdruck", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub LicInfo_WithoutLicenceIsNotRegistered()
+        Dim oLic As New LicInfo("SpeedUp_Helper.dll", LgSpdUp.Si)
+        Assert.False(oLic.RegisterStatus)
+        Assert.Equal("", oLic.Frima)
+    End Sub
+
+End Class
