@@ -122,8 +122,8 @@ Public Class FrmAnalyse
 
         Me.DataGrid.Invalidate()
 
-        ' Needs a running Inventor instance, because GetActiveObject throws otherwise.
-        _oInvApp = Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        ' The running Inventor is the one the add-in was loaded into.
+        _oInvApp = SpeedUpSrv.InventorApplication
         Dim oActDoc = _oInvApp.ActiveDocument
         If IsNothing(oActDoc) Then Exit Sub
 

@@ -65,8 +65,7 @@ Public Class FrmDoIdw
     ' Stückliste
     '-----------
     Try
-      mApp = CType(System.Runtime.InteropServices.Marshal.
-        GetActiveObject("Inventor.Application"), Inventor.Application)
+      mApp = SpeedUpSrv.InventorApplication
 
       mDrawDoc = CType(mApp.ActiveDocument, Inventor.DrawingDocument)
 
@@ -325,8 +324,7 @@ Public Class FrmDoIdw
 
     Dim mApp As Inventor.Application
 
-    mApp = CType(System.Runtime.InteropServices.Marshal.
-      GetActiveObject("Inventor.Application"), Inventor.Application)
+    mApp = SpeedUpSrv.InventorApplication
 
     ' Nicht Pdf sondern nur kopieren
     Dim mDrawDoc As Inventor.DrawingDocument = CType(mApp.ActiveDocument, Inventor.DrawingDocument)

@@ -99,7 +99,7 @@ Public Class frm_Do_IAM
 
         'Attachement to Inventor...
         Try
-            oInventorApplication = DirectCast(Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application"), Inventor.Application)
+            oInventorApplication = SpeedUpSrv.InventorApplication
             oInventorAssemblyDefinition = oInventorApplication.ActiveDocument
             oInventorBom = oInventorAssemblyDefinition.ComponentDefinition.BOM
 

@@ -31,8 +31,8 @@ Module mod_IdwTools
 
         Dim nTolTyp As Integer
 
-        ' Attaches to the running application instance. This throws if none is running.
-        _oApp = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        ' The running application is the one the add-in was loaded into.
+        _oApp = SpeedUpSrv.InventorApplication
 
         ' Exit if no documents are open
         If _oApp.Documents.Count = 0 Then
@@ -161,7 +161,7 @@ Module mod_IdwTools
 
     End Sub
     Sub ErstellePruefTabelle()
-        _oApp = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        _oApp = SpeedUpSrv.InventorApplication
         Dim oDim As DrawingDimension
         Dim oDimensions As DrawingDimensions
 
@@ -363,7 +363,7 @@ Module mod_IdwTools
         Dim sBegin As String = "Klammer Auf"
         Dim sEnd As String = "Klammer Zu"
         Dim om As Double = 0.22       'Zeichnungsmaßstab
-        _oApp = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        _oApp = SpeedUpSrv.InventorApplication
 
         ' Exit if no documents are open
         If _oApp.Documents.Count = 0 Then

@@ -1,13 +1,13 @@
 ''' <summary>
-''' Both getters always return Nothing and both setters discard the value, so nothing can be stored
-''' through these properties.
+''' InventorApplication is the running Inventor found through COM; the Cfg getter returns Nothing
+''' and both setters discard the value, so nothing can be stored through these properties.
 ''' </summary>
 Class Speedupsrv
     Friend Shared ReadOnly IpartsDropFormular As frm_SelectBibo
 
     Public Shared Property InventorApplication As Inventor.Application
         Get
-            Return Nothing
+            Return System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
         End Get
         Set(value As Inventor.Application)
         End Set

@@ -91,6 +91,10 @@ Namespace Inventor
         Public Event OnResetCommandBars(CommandBars As ObjectsEnumerator, Context As NameValueMap)
         Public Event OnResetRibbonInterface(Context As NameValueMap)
         Public Event OnResetShortcuts(Context As NameValueMap)
+
+        Friend Sub RaiseResetRibbonInterface(ctx As NameValueMap)
+            RaiseEvent OnResetRibbonInterface(ctx)
+        End Sub
     End Class
 
     Public Class UserInputEvents

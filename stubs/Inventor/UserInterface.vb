@@ -216,6 +216,19 @@ Namespace Inventor
             Return bar
         End Function
 
+        ''' <summary>
+        ''' Stand-in for the user's reset of the ribbons in Inventor's options: the add-ins' tabs are taken
+        ''' out of every ribbon and OnResetRibbonInterface asks the add-ins to build theirs again.
+        ''' </summary>
+        Public Sub ResetRibbonInterface()
+            For Each rb As Ribbon In Ribbons
+                For Each tb As RibbonTab In rb.RibbonTabs
+                    If tb.ClientId <> "" Then tb.Delete()
+                Next
+            Next
+            UserInterfaceEvents.RaiseResetRibbonInterface(New NameValueMap)
+        End Sub
+
         ''' <summary>The environment of the document being edited.</summary>
         Public ReadOnly Property ActiveEnvironment As InventorEnvironment
             Get

@@ -18,4 +18,9 @@ Public NotInheritable Class TestConfig
         MyTools.UserValueSave(myCfgCls.RegKeyName, cFile)
         Return cFile
     End Function
+
+    ''' <summary>Full name of a file of the test's Samples folder.</summary>
+    Public Shared Function Sample(cName As String) As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Samples", cName)
+    End Function
 End Class

@@ -1409,8 +1409,7 @@ n_a:
 
     Private Sub SuchPropertySet(cModus As String)
 
-        ' The Inventor instance is obtained through Marshal.GetActiveObject, not taken from _oApp.
-        Dim oApp As Inventor.Application = Marshal.GetActiveObject("Inventor.Application")
+        Dim oApp As Inventor.Application = _oApp
         Dim oAssDoc As Inventor.AssemblyDocument = CType(oApp.ActiveDocument, Inventor.AssemblyDocument)
 
         Dim oBOMDoc As Inventor.AssemblyComponentDefinition = oAssDoc.ComponentDefinition
