@@ -52,8 +52,15 @@ Public NotInheritable Class Dialogs
                                     For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                         If Not frm.Modal OrElse Not frm.Visible Then Continue For
                                         seen.Add(frm.Text & ": " & DialogText(frm))
-                                        frm.DialogResult = If(nNext < results.Length, results(nNext), DialogResult.OK)
+                                        Dim eResult = If(nNext < results.Length, results(nNext), DialogResult.OK)
                                         nNext += 1
+                                        ' A click on the form's button for that answer, else the answer itself.
+                                        Dim oButton = AllControls(frm).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = eResult AndAlso b.Enabled)
+                                        If oButton IsNot Nothing Then
+                                            GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oButton, {EventArgs.Empty})
+                                        Else
+                                            frm.DialogResult = eResult
+                                        End If
                                     Next
                                 End Sub
         oTimer.Start()
@@ -64,6 +71,10 @@ Public NotInheritable Class Dialogs
             oTimer.Dispose()
         End Try
         Return seen
+    End Function
+
+    Private Shared Function AllControls(oParent As Control) As IEnumerable(Of Control)
+        Return oParent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
     ''' <summary>A message box's text, or the texts of a form's controls.</summary>

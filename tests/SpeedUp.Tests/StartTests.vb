@@ -74,4 +74,42 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SwitchEnv_NewConfigurationReachesTheAddIn()
+        Using oAddIn As New AddInFixture()
+            Dim cOther As String = TestConfig.NewConfigFile()
+            ' The dialog offers the stored configuration; OK takes it.
+            Dim seen = Dialogs.Answer(Sub() oAddIn.Run("SpeedUp:SwitchEnv"))
+            Assert.Single(seen)
+            Assert.Equal(cOther, SpeedUp.SpeedUpSrv.Cfg.FullXmlFileName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContextMenu_OffersCopyAndReplaceOnlyForOneSelectedOccurrence()
+        Using oAddIn As New AddInFixture()
+            Dim oDoc As Inventor.AssemblyDocument = oAddIn.App.Documents.Open(TestConfig.Sample("Start/Baugruppe.iam"))
+            Dim oNone = oAddIn.App.UserInterfaceManager.ShowContextMenu()
+            Assert.DoesNotContain(oNone.Controls.Cast(Of Inventor.CommandBarControl)(), Function(c) c.ControlDefinition IsNot Nothing)
+
+            oDoc.SelectSet.Select(oDoc.ComponentDefinition.Occurrences(1))
+            Dim oBar = oAddIn.App.UserInterfaceManager.ShowContextMenu()
+            Dim names = oBar.Controls.Cast(Of Inventor.CommandBarControl)().Where(Function(c) c.ControlDefinition IsNot Nothing).Select(Function(c) c.ControlDefinition.InternalName).ToList()
+            Assert.Equal({"SpeedUp:CpyRepl2", "SpeedUp:CpyRepl1"}, names)
+            Dim oSub = oBar.Controls.Cast(Of Inventor.CommandBarControl)().Single(Function(c) c.DisplayName = "Komponente").CommandBar
+            Assert.Equal(2, oSub.Controls.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Quit_KeepsTheLibraryWindowPosition()
+        Using oAddIn As New AddInFixture()
+            MyTools.UserValueSave("iPartBrowser", "")
+            Dim oWindow = oAddIn.App.UserInterfaceManager.DockableWindows.Cast(Of Inventor.DockableWindow)().First(Function(w) w.InternalName = "SPEEDUP_IPART")
+            oWindow.Move(10, 20, 300, 400)
+            oAddIn.App.Quit()
+            Assert.StartsWith("10,20,300,400", CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\ixmevia_lib\", "iPartBrowser", "")))
+        End Using
+    End Sub
+
 End Class
