@@ -216,7 +216,7 @@ Public Class FrmAnalyse
         strRow(eSpalte.FileCreate) = "-"
         strRow(eSpalte.FileSave) = "-"
 
-        strRow(eSpalte.DocumentFound) = "ja"
+        If Not IsNothing(oRfdDoc.ReferencedDocument) Then strRow(eSpalte.DocumentFound) = "ja"
         strRow(eSpalte.DifferentDocument) = Fmt(oRfdDoc.DifferentDocument)
         strRow(eSpalte.DocumentType) = oRfdDoc.DocumentType.ToString
         strRow(eSpalte.ReferenceStatus) = FmtRefStat(oRfdDoc.ReferenceStatus)
@@ -322,6 +322,16 @@ Public Class FrmAnalyse
 
     End Sub
 
+
+    ''' <summary>
+    ''' A click on a row (the right click that opens the context menu too) remembers its file for
+    ''' 'öffne Ordner'.
+    ''' </summary>
+    Private Sub DataGrid_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGrid.CellMouseDown
+        If e.RowIndex >= 0 Then
+            _cDateiClicked = CStr(Me.DataGrid.Rows(e.RowIndex).Cells(eSpalte.Fullname).Value)
+        End If
+    End Sub
 
     Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
 

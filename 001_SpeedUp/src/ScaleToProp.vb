@@ -68,7 +68,9 @@ Public Module ScaleToProp
         For i = 0 To intLen - 1
             If sDecString.Substring(i, 1) = "." Then
                 'Set tolerance to correspond to precision of decimal value
-                dblTolerance = 1 / (10 ^ (intLen - i))
+                ' Relative to the value: near 1/50 the fractions 1/n lie only 0.0004 apart, so an
+                ' absolute 0.001 would stop at 1/48.
+                dblTolerance = Math.Abs(dblDecimal) / (10 ^ (intLen - i))
                 Exit For
             End If
         Next i

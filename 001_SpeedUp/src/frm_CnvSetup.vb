@@ -56,6 +56,10 @@ Public Class frm_CnvSetup
             ' Setting Checked here raises CheckedChanged, which writes the same value back to the
             ' configuration.
             cb_ConvKomplex.Checked = _myCfg.Cnv.Komplex
+            ' The kinds in column 0 of both grids are the texts of myCnv.Enum2Text. Without an
+            ' Inventor session the converter stays Nothing, after GetInventor's message.
+            GetInventor()
+            _myCnv = New myCnvLib.myCnv(_oApp, _myCfg)
         Catch ex As Exception
         End Try
         ' BuildDbStyle and BuildDBLayer run outside any handler here. An exception from StyleDB
@@ -524,12 +528,13 @@ Public Class frm_CnvSetup
         _myCfg.Cnv.Komplex = cb_ConvKomplex.Checked
     End Sub
     ''' <summary>
-    ''' GetActiveObject only attaches to a running session and never starts one. On failure _oApp
-    ''' becomes Nothing, and callers must expect their next access to throw.
+    ''' Takes the running session (in the add-in the host's application, in the setup program the
+    ''' one GetActiveObject finds) and never starts one. On failure _oApp becomes Nothing, and callers
+    ''' must expect their next access to throw.
     ''' </summary>
     Private Sub GetInventor()
         Try
-            _oApp = DirectCast(Marshal.GetActiveObject("Inventor.Application"), Inventor.Application)
+            _oApp = DirectCast(SpeedUpSrv.InventorApplication, Inventor.Application)
         Catch
             _oApp = Nothing
             MessageBox.Show("Kein Inventor gefunden")

@@ -393,7 +393,7 @@ Public Class frm_SetupStamps
         Dim cSetNr As String = lbSet.Items((lbSet.Items.Count - 1).ToString)
         cSetNr = (Val(cSetNr) + 1).ToString("000")
 
-        _aStampSet.Add(New String() {cSetNr, "neues Set", "Media Box angeben ...", "Stempel erzeugen ...", "0 ", "0", "1"})
+        _aStampSet.Add(New String() {cSetNr, "neues Set", "Media Box angeben ...", "Stempel erzeugen ...", "0 ", "0", "1", ""})
         NeueMaske(_cStampSetNr)
         _lChange = True
 

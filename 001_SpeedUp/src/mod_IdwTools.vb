@@ -41,11 +41,11 @@ Module mod_IdwTools
         End If
 
         ' Exit if active document is not a drawing document
-        oDrawDoc = _oApp.ActiveDocument
-        If Not oDrawDoc.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
+        If Not _oApp.ActiveDocument.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
             MsgBox("Nur in Zeichnungen verfügbar!")
             Exit Sub
         End If
+        oDrawDoc = _oApp.ActiveDocument
 
         oSheet = oDrawDoc.ActiveSheet
         oDimensions = oSheet.DrawingDimensions
@@ -74,7 +74,8 @@ Module mod_IdwTools
             'Abmaße vorhanden
             ReDim aPassListe(nZeile * 4 - 1)
             ' From here on nZeile counts the rows filled so far. After the loops it equals the
-            ' number of rows that SortArray, DeleteDoppelt and CreateTable use.
+            ' number of rows that SortArray and DeleteDoppelt use; DeleteArray then lowers it to
+            ' the distinct rows that CreateTable uses.
             nZeile = 0
 
             'Abmaße/Passmaße ermitteln:
@@ -153,6 +154,9 @@ Module mod_IdwTools
             '-----------------------------------------------------------------------------------------------------
             SortArray()
             DeleteDoppelt()
+            ' The copies blanked to "0" sort to the end, where DeleteArray cuts them off.
+            SortArray()
+            DeleteArray()
             CreateTable()
         Else
             'Keine Abmaße vorhanden
@@ -172,11 +176,11 @@ Module mod_IdwTools
         End If
 
         ' Exit if active document is not a drawing document
-        oDrawDoc = _oApp.ActiveDocument
-        If Not oDrawDoc.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
+        If Not _oApp.ActiveDocument.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
             MsgBox("Nur in Zeichnungen verfügbar!")
             Exit Sub
         End If
+        oDrawDoc = _oApp.ActiveDocument
 
         oSheet = oDrawDoc.ActiveSheet
         oDimensions = oSheet.DrawingDimensions
@@ -373,11 +377,11 @@ Module mod_IdwTools
 
         ' Exit if active document is not a drawing document
         Dim oDrawDoc As DrawingDocument
-        oDrawDoc = _oApp.ActiveDocument
-        If Not oDrawDoc.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
+        If Not _oApp.ActiveDocument.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
             MsgBox("Nur in Zeichnungen verfügbar!")
             Exit Sub
         End If
+        oDrawDoc = _oApp.ActiveDocument
 
 
         'KlammerAuf-Symbol erstellen
@@ -412,7 +416,9 @@ Module mod_IdwTools
         Dim oTransGeo As Inventor.TransientGeometry
 
         'Startpunkt für die Platzierung
-        Dim dStartPointX, dStartPointY As Double
+        ' The note is laid out leftwards from its start point, 2 cm inside the sheet's upper right corner.
+        Dim dStartPointX As Double = oSheet.Width - 2
+        Dim dStartPointY As Double = oSheet.Height - 2
 
         ' Surface-Texture-Object-Collection mit allen vorhandenen Oberflächen erstellen
         ' und Prüfarry vorbereiten ...

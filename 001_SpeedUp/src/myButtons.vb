@@ -361,8 +361,12 @@ Class myButtons : Inherits myButton
 
             Else
                 ' The foreground window, normally Inventor, becomes the owner of the folder
-                ' dialog.
-                Dim fh As IntPtr = GetForegroundWindow() 'Hwnd
+                ' dialog. Mono's user32 has no GetForegroundWindow: there the dialog has no owner.
+                Dim fh As IntPtr = IntPtr.Zero
+                Try
+                    fh = GetForegroundWindow() 'Hwnd
+                Catch ex As EntryPointNotFoundException
+                End Try
                 Dim folderDlg As New FolderBrowserDialogEx.FolderBrowserDialogEx
                 folderDlg.Title = "Zielordner für neue Datei angeben ... "
                 folderDlg.SelectedPath = _oApp.FileLocations.Workspace

@@ -360,8 +360,12 @@ Namespace Inventor
     End Class
 
     ''' <summary>
-    ''' Tolerance of a dimension, in cm. SetToFits stores the fit; the limits Upper/Lower are the stored
-    ''' values (the stand-in keeps no fit tables).
+    ''' Tolerance of a dimension, in cm. SetToFits stores the fit. The stand-in keeps no fit tables: the
+    ''' limits are stored values, HoleUpper/HoleLower while the dimension shows only its hole tolerance,
+    ''' ShaftUpper/ShaftLower while it shows only its shaft tolerance, else (or when those are not
+    ''' stored) Upper/Lower:
+    '''   &lt;Tolerance ToleranceType="kLimitsFitsStackedTolerance" HoleTolerance="H7" ShaftTolerance="g6"
+    '''              HoleUpper="0.0015" HoleLower="0" ShaftUpper="-0.0005" ShaftLower="-0.0014"/&gt;
     ''' </summary>
     Public Class Tolerance
         Inherits XmlObject
@@ -386,15 +390,23 @@ Namespace Inventor
 
         Public ReadOnly Property Upper As Double
             Get
-                Return GetDouble("Upper")
+                Return Limit("Upper")
             End Get
         End Property
 
         Public ReadOnly Property Lower As Double
             Get
-                Return GetDouble("Lower")
+                Return Limit("Lower")
             End Get
         End Property
+
+        ''' <summary>The stored limit of the fit shown now (see the class).</summary>
+        Private Function Limit(name As String) As Double
+            Dim shown As String = ""
+            If HoleTolerance.Length > 0 AndAlso ShaftTolerance.Length = 0 Then shown = "Hole"
+            If ShaftTolerance.Length > 0 AndAlso HoleTolerance.Length = 0 Then shown = "Shaft"
+            Return GetDouble(shown & name, GetDouble(name))
+        End Function
 
         Public Sub SetToFits(ToleranceType As ToleranceTypeEnum, HoleTolerance As String, ShaftTolerance As String)
             SetValue("ToleranceType", ToleranceType)

@@ -315,10 +315,13 @@ Namespace Inventor
             End Get
         End Property
 
-        Public ReadOnly Property Scale As Double
+        Public Property Scale As Double
             Get
                 Return GetDouble("Scale", 1)
             End Get
+            Set(value As Double)
+                SetValue("Scale", value)
+            End Set
         End Property
 
         ''' <summary>The model the view shows (its FullFileName attribute).</summary>
@@ -331,7 +334,32 @@ Namespace Inventor
 
     Public Class DrawingViews
         Inherits XmlCollection(Of DrawingView)
+
+        ''' <summary>
+        ''' Places a base view of the model (what the user does with the base view command): a view named
+        ''' "Ansicht" and its number, with its position (cm), scale and the model's file.
+        ''' </summary>
+        Public Function AddBaseView(Model As _Document, Position As Point2d, Scale As Double, ViewOrientation As ViewOrientationTypeEnum,
+                                    ViewStyle As DrawingViewStyleEnum, Optional ModelViewName As String = "",
+                                    Optional ArbitraryCamera As Object = Nothing, Optional AdditionalOptions As Object = Nothing) As DrawingView
+            Dim v = AddNew("Ansicht" & (Count + 1))
+            v.SetValue("X", Position.X)
+            v.SetValue("Y", Position.Y)
+            v.SetValue("Scale", Scale)
+            v.SetValue("ViewOrientation", ViewOrientation)
+            v.SetValue("ViewStyle", ViewStyle)
+            v.SetValue("FullFileName", Model.FullFileName)
+            Return v
+        End Function
     End Class
+
+    Public Enum ViewOrientationTypeEnum
+        kFrontViewOrientation = 10764
+    End Enum
+
+    Public Enum DrawingViewStyleEnum
+        kHiddenLineDrawingViewStyle = 32257
+    End Enum
 
 #End Region
 

@@ -8,7 +8,8 @@
 '     <BalloonStyles><BalloonStyle Name="Positionsnummer (DIN)" StyleLocation="kBothStyleLocation" UpToDate="true"/></BalloonStyles>
 '     <Layers><Layer Name="Symbole (DIN)"/></Layers>  ... DimensionStyles, CentermarkStyles, TextStyles, ...
 '   </StylesManager>
-' A style is in use while anything in the drawing names it (see DrawingBase.vb).
+' A style is in use while anything in the drawing names it (see DrawingBase.vb). A standard of another
+' drawing made the active one is copied in with the object defaults, styles and layers it names.
 Namespace Inventor
 
     Public Class DrawingStylesManager
@@ -19,9 +20,29 @@ Namespace Inventor
                 Return If(Me.GetRef(Of DrawingStandardStyleObject)(), StandardStyles.Cast(Of DrawingStandardStyle)().FirstOrDefault())
             End Get
             Set(value As DrawingStandardStyle)
-                Me.SetRef(DirectCast(value, DrawingStandardStyleObject))
+                Dim oStandard = DirectCast(value, DrawingStandardStyleObject)
+                If oStandard IsNot Nothing AndAlso oStandard.DocumentNode IsNot DocumentNode Then TakeOver(oStandard.Node)
+                Me.SetRef(oStandard)
             End Set
         End Property
+
+        ''' <summary>
+        ''' Brings a style of another drawing into this one together with the styles and layers it names
+        ''' (a standard its object defaults, these their styles and layers), as the host does when a
+        ''' standard comes from a template or the style library. One of the same kind and name that is
+        ''' here already is kept.
+        ''' </summary>
+        Private Sub TakeOver(el As XElement)
+            Dim source = el.Ancestors("StylesManager").First()
+            Dim name = CStr(el.Attribute("Name"))
+            Dim group = Child(el.Parent.Name.LocalName)
+            If group.Elements(el.Name).Any(Function(e) CStr(e.Attribute("Name")) = name) Then Exit Sub
+            group.Add(New XElement(el))
+            For Each att In el.DescendantsAndSelf().Attributes().ToList()
+                Dim used = source.Descendants(att.Name.LocalName).FirstOrDefault(Function(e) CStr(e.Attribute("Name")) = att.Value)
+                If used IsNot Nothing Then TakeOver(used)
+            Next
+        End Sub
 
         Public ReadOnly Property StandardStyles As DrawingStandardStylesEnumerator
             Get

@@ -1,7 +1,9 @@
 ' Stand-in for the Autodesk Inventor API (namespace Inventor): the render styles, lighting styles and
 ' materials of a part or assembly, kept in the document's XML:
-'   <RenderStyles><RenderStyle Name="Rot" StyleLocation="kLocalStyleLocation" InUse="false" UpToDate="true"/></RenderStyles>
+'   <RenderStyles><RenderStyle Name="Rot" StyleLocation="kLocalStyleLocation" UpToDate="true"/></RenderStyles>
 '   <LightingStyles><LightingStyle .../></LightingStyles>  <Materials><Material .../></Materials>
+' As with the drawing styles (DrawingBase.vb), a style is in use while anything in the document names it in
+' an attribute of its kind, e.g. <ComponentDefinition Material="Stahl" RenderStyle="Blau" LightingStyle="Studio"/>.
 Namespace Inventor
 
     ''' <summary>Common part of the model styles: name, where the style lives, whether it is used.</summary>
@@ -25,7 +27,7 @@ Namespace Inventor
 
         Public ReadOnly Property InUse As Boolean
             Get
-                Return GetBool("InUse")
+                Return Me.IsUsed()
             End Get
         End Property
 
@@ -35,9 +37,9 @@ Namespace Inventor
             End Get
         End Property
 
-        ''' <summary>Removes the style from the document.</summary>
+        ''' <summary>Removes the style from the document; like the host, refuses while it is in use.</summary>
         Public Sub Delete()
-            Node.Remove()
+            Me.DeleteUnused()
         End Sub
     End Class
 

@@ -343,9 +343,13 @@ Namespace DebenuPDFLibraryNET1211
             Return CInt(Math.Round(255 * Math.Max(0, Math.Min(1, value))))
         End Function
 
+        ''' <summary>
+        ''' The font of drawn text, WinAnsi-encoded (as the library's standard fonts), so the text
+        ''' stands as plain strings in the page content and can be read back from the file.
+        ''' </summary>
         Private Function TextFont(textSize As Double) As XFont
             Dim nStyle As XFontStyleEx = If(_selected.Underline <> 0, XFontStyleEx.Underline, XFontStyleEx.Regular)
-            Return New XFont(FontFamily, textSize, nStyle, New XPdfFontOptions(PdfFontEncoding.Unicode))
+            Return New XFont(FontFamily, textSize, nStyle, New XPdfFontOptions(PdfFontEncoding.WinAnsi))
         End Function
 
 #End Region

@@ -621,7 +621,7 @@ Public Class MyPdfCls
                             ' that have a drawing.
                             For Each aRow In _myBomDb.Rows
                                 If sRow(EBomDb.FileName) = aRow(EBomDb.FileName) Then
-                                    If aRow(EBomDb.HasIdw) > 0 Then aRow(EBomDb.Auswahl) = True
+                                    If CBool(aRow(EBomDb.HasIdw)) Then aRow(EBomDb.Auswahl) = True
                                 End If
                             Next
 
@@ -1034,8 +1034,8 @@ Public Class MyPdfCls
                 ' Create a Tempfilename ....
 
                 Dim cTempPdfFile As String = IO.Path.GetTempFileName()
-                ' Replace Extension ...
-                cTempPdfFile = cTempPdfFile.ToUpper.Replace(".TMP", ".PDF")
+                ' Replace Extension ... (only the extension: the temp folder's path keeps its case)
+                cTempPdfFile = Path.ChangeExtension(cTempPdfFile, ".PDF")
 
                 ' Copy File to TEMP ...
                 File.Copy(cPDFFile, cTempPdfFile)
@@ -2176,6 +2176,8 @@ n_a:
 
             nValueSet += 1
             cPdfZiel = cPdfZiel.Replace(".PDF", "." & nValueSet.ToString & ".PDF")
+        Else
+            cFirstValue = cPdfZiel
         End If
 
         Return cPdfZiel

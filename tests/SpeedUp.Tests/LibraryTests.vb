@@ -1,0 +1,118 @@
+Imports SpeedUp.myLib
+
+''' <summary>
+''' The iPart library (E4): the window frm_SelectBibo on a library database of Samples/Library, and the
+''' add-in's handlers that name and preset a dropped library part.
+''' </summary>
+Public Class LibraryTests
+
+    ''' <summary>A copy of Samples/Library in a folder of its own (the library root and the work folder).</summary>
+    Private Shared Function CopyLibrary() As String
+        Dim cDir As String = Path.Combine(Path.GetTempPath(), "SpeedUpLib_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(cDir)
+        For Each cFile In Directory.GetFiles(TestConfig.Sample("Library"))
+            File.Copy(cFile, Path.Combine(cDir, Path.GetFileName(cFile)))
+        Next
+        Return cDir
+    End Function
+
+    ''' <summary>iPart mode on the library of cLib, with two property presets and two visible columns.</summary>
+    Private Shared Sub LibrarySetup(oCfg As myCfgCls, cLib As String)
+        oCfg.Inv.iPartMode = True
+        oCfg.Bib.BiboRoot = cLib
+        oCfg.Bib.BibliotheksPfad = Path.Combine(cLib, "Bibliothek.xml")
+        oCfg.WriteXmlArray("IPARTS_VAR", New ArrayList From {New String() {"U->Werkstoff", "1.4301"},
+                                                            New String() {"E->kDescriptionDesignTrackingProperties", "Buchse gehärtet"}})
+        oCfg.WriteXmlArray("IPARTS_INV", New ArrayList From {New String() {"COL01", "Benennung", "120"},
+                                                            New String() {"COL02", "Norm", "80"}})
+    End Sub
+
+    Private Shared Function CustomProperty(oDoc As Inventor.Document, cName As String) As Object
+        Return oDoc.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}").Item(cName).Value
+    End Function
+
+    <Fact>
+    Public Sub DroppedLibraryPart_IsSavedUnderTheVariantNameWithPresetProperties()
+        Dim cLib As String = CopyLibrary()
+        Using oAddIn As New AddInFixture(Sub(c) LibrarySetup(c, cLib))
+            Dim frm = SpeedUp.SpeedUpSrv.IpartsDropFormular
+
+            ' The window lists the library with the configured columns, and the search filters it.
+            Assert.Equal(2, frm.dg_Liste.Rows.Count)
+            Assert.True(frm.dg_Liste.Columns("COL01").Visible)
+            Assert.Equal("Benennung", frm.dg_Liste.Columns("COL01").HeaderText)
+            Assert.False(frm.dg_Liste.Columns("TOCHTER_NAME").Visible)
+            frm.tb_Suche.Text = "Buchse"
+            Assert.Equal(1, frm.dg_Liste.Rows.Count)
+
+            ' The drag of the row starts the drop.
+            Dim oIam = oAddIn.App.Documents.Open(Path.Combine(cLib, "Baugruppe.iam"))
+            frm.dg_Liste.Rows(0).Selected = True
+            frm.Set_ClsVars(frm.dg_Liste.SelectedRows)
+            Assert.True(frm.DropAktiv)
+
+            ' Inventor places the part: its place command runs and the new member is saved.
+            oAddIn.Run("AssemblyPlaceDeselComponentCmd")
+            Assert.True(frm.DropKindAktiv)
+            Dim oMember = oAddIn.App.Documents.Add(Inventor.DocumentTypeEnum.kPartDocumentObject, Path.Combine(cLib, "Buchse.ipt"), False)
+            oMember.Save()
+
+            Dim cVariant As String = Path.Combine(cLib, "Varianten", "Buchse-12,000.ipt")
+            Assert.Equal(cVariant, oMember.FullFileName.Replace("\", "/"))
+            Assert.True(File.Exists(cVariant))
+            Dim oSaved = XDocument.Load(cVariant).Root
+            Assert.Equal("Buchse B12 D12,000", CStr(oSaved.Attribute("DisplayName")))
+            Dim oProps = oSaved.Descendants("Property")
+            Assert.Equal("1.4301", CStr(oProps.Single(Function(p) CStr(p.Attribute("Name")) = "Werkstoff").Attribute("Value")))
+            Assert.Equal("Buchse gehärtet", CStr(oProps.Single(Function(p) CStr(p.Attribute("Name")) = "Description").Attribute("Value")))
+
+            ' The place command ends: the drop is over.
+            oAddIn.App.CommandManager.StopActiveCommand()
+            Assert.False(frm.DropAktiv)
+            Assert.False(frm.DropKindAktiv)
+            Assert.Equal("", frm.DropFullFileName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChangeComponentAndComputeRow_FindTheSelectedMemberAndEndTheDrop()
+        Dim cLib As String = CopyLibrary()
+        Using oAddIn As New AddInFixture(Sub(c) LibrarySetup(c, cLib))
+            Dim frm = SpeedUp.SpeedUpSrv.IpartsDropFormular
+            Dim oIam = oAddIn.App.Documents.Open(Path.Combine(cLib, "Baugruppe.iam"))
+            Dim oOcc = CType(oIam, Inventor.AssemblyDocument).ComponentDefinition.Occurrences(1)
+
+            ' Change component on the selected member: the drop takes the member's factory from the library.
+            oIam.SelectSet.Select(oOcc)
+            oAddIn.Run("AssemblyChangeComponentCmd")
+            Assert.True(frm.DropAktiv)
+            Assert.Equal("Buchse.ipt", Path.GetFileName(frm.iPartFullFileName))
+            Assert.Equal("ipart_name + ""-"" + GetParameter(""D"") + "".ipt""", frm.VarianteEvalFile)
+            oAddIn.App.CommandManager.StopActiveCommand()
+            Assert.False(frm.DropAktiv)
+
+            ' Compute row: the properties of the document being edited are restored when the drop ends.
+            oAddIn.Run("PartComputeiPartRowCtxCmd")
+            Assert.True(frm.DropAktiv)
+            oIam.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}").Item("Werkstoff").Value = "geändert"
+            oAddIn.App.CommandManager.StopActiveCommand()
+            Assert.False(frm.DropAktiv)
+            Assert.Equal("S235", CustomProperty(oIam, "Werkstoff"))
+        End Using
+
+        ' A factory that is not in the library database is reported, and no drop starts.
+        Using oAddIn As New AddInFixture(Sub(c)
+                                             LibrarySetup(c, cLib)
+                                             c.Bib.BiboRoot = Path.Combine(cLib, "Andere")
+                                         End Sub)
+            Dim frm = SpeedUp.SpeedUpSrv.IpartsDropFormular
+            Dim oIam = oAddIn.App.Documents.Open(Path.Combine(cLib, "Baugruppe.iam"))
+            oIam.SelectSet.Select(CType(oIam, Inventor.AssemblyDocument).ComponentDefinition.Occurrences(1))
+            Dim seen = Dialogs.Answer(Sub() oAddIn.Run("AssemblyChangeComponentCmd"))
+            Assert.Contains(seen, Function(s) s.Contains("Inventor Datei nicht in der Datenbank!"))
+            Assert.False(frm.DropAktiv)
+            Assert.Equal("", frm.iPartFullFileName)
+        End Using
+    End Sub
+
+End Class
