@@ -220,9 +220,11 @@ Partial Public Class frm_Basis
         Dim _DisAllCmdList As New ArrayList
 
         Try
-            ' Column 0 is the "inaktiv" flag and column 3 the InternalName; each checked name is
-            ' taken once, even if it appears in several rows.
-            If cb_modDisCmd.Enabled Then
+            ' The ticks are taken over only while the command list is shown (cb_modDisCmd checked,
+            ' which fills _myCmdDb); otherwise the stored list stays. Column 0 is the "inaktiv"
+            ' flag and column 3 the InternalName; each checked name is taken once, even if it
+            ' appears in several rows.
+            If cb_modDisCmd.Checked Then
                 For Each _DisRow As DataRow In _myCmdDb.Rows
                     If CBool(_DisRow(0)) Then ' Checked
                         If Not _DisAllCmdList.Contains(_DisRow(3).ToString) Then
@@ -309,10 +311,10 @@ Partial Public Class frm_Basis
             Case "tab_base"
             Case "tab_disable"
                 ' BuildDbCmd adds rows without clearing the table, so _lInIConv limits this set-up
-                ' to the first visit of the tab.
+                ' to the first visit of the tab. Checking the box fills the table through its
+                ' CheckedChanged handler.
                 If Not _lInIConv Then
                     cb_modDisCmd.Checked = _myCfg.Inv.DisMode ' Disable cmds visibel
-                    If cb_modDisCmd.Checked Then BuildDbCmd()
                     _lInIConv = True
                 End If
             Case "tab_pdf"

@@ -13,7 +13,7 @@ Partial Public Class frm_Basis
 
     Private Sub ReadAllInvCmds_Click(sender As Object, e As EventArgs) Handles ReadAllInvCmds.Click
         Dim OldListe As ArrayList = _myCfg.Inv.DisAllCmdList
-        Dim NewListe As ArrayList = GetCommandlist()
+        Dim NewListe As ArrayList = Tools.GetCommandlist()
         Dim MergeList As New ArrayList
         Dim i As Long = 0
         ' Nothing is taken as no Inventor reached. The stored list and _myCmdDb are then left
@@ -42,13 +42,15 @@ Partial Public Class frm_Basis
                 End If
             Next
         End If
-        ' i equals MergeList.Count, so the message appears only when something was added.
+        ' i equals MergeList.Count, so the message appears only when something was added. The new
+        ' commands are added to the stored list.
         If i > 0 Then
             For Each xx In MergeList
-                NewListe.Add(New Object() {xx(0), xx(1), xx(2), xx(3), xx(4)})
+                OldListe.Add(New Object() {xx(0), xx(1), xx(2), xx(3), xx(4)})
             Next
             MessageBox.Show(i.ToString() & " neue Befehle hinzugefügt ", "Speedup .. ")
         End If
+        If cb_DeleteList.Checked = False Then NewListe = OldListe
 
         ' The stored list is replaced only after Inventor answered. After that, _myCmdDb is
         ' emptied and rebuilt.

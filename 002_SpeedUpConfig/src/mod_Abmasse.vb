@@ -27,7 +27,7 @@ End Class
 ''' Holds names and paths for an iPart and its variant, plus a drop flag. It has no logic of its
 ''' own.
 ''' </summary>
-Class frm_SelectBibo
+Public Class frm_SelectBibo
     Friend Shared ReadOnly IpartsDropFormular As frm_SelectBibo
     Friend ReadOnly VarianteEvalFile As String
     Friend DropAktiv As Boolean

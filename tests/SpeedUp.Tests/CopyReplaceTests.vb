@@ -9,26 +9,9 @@ Public Class CopyReplaceTests
 
     Private Const UserProps As String = "{D5CDD505-2E9C-101B-9397-08002B2CF9AE}"
 
-    ''' <summary>
-    ''' The customer form DLL with its .config in a folder of its own, one for the whole test run: the
-    ''' add-in keeps the DLL it loaded first. The add-in finds the .config by the DLL's name in lower
-    ''' case (Windows ignores case), so the whole path is in lower case.
-    ''' </summary>
-    Private Shared ReadOnly FormDll As String = MakeFormDll()
-
-    Private Shared Function MakeFormDll() As String
-        Dim cDir As String = Path.Combine(Path.GetTempPath(), "speedupform_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(cDir)
-        Dim cDll As String = Path.Combine(cDir, "customerform.dll")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CustomerForm.dll"), cDll)
-        File.WriteAllText(Path.Combine(cDir, "customerform.config"),
-                          "<?xml version=""1.0""?><configuration><appSettings><add key=""FRM_IDW"" value=""YES""/></appSettings></configuration>")
-        Return cDll
-    End Function
-
     ''' <summary>The counter file the form DLL numbers from (beside the DLL it was loaded from).</summary>
     Private Shared Function CounterFile() As String
-        Return Path.ChangeExtension(Assembly.LoadFrom(FormDll).Location, ".counter")
+        Return Path.ChangeExtension(Assembly.LoadFrom(TestConfig.FormDll).Location, ".counter")
     End Function
 
     ''' <summary>A copy of Samples/CopyReplace in a folder of its own.</summary>
@@ -43,7 +26,7 @@ Public Class CopyReplaceTests
 
     Private Shared Sub FormSetup(oCfg As myCfgCls)
         oCfg.Inv.FrmMode = True
-        oCfg.Inv.FrmDLLName = FormDll
+        oCfg.Inv.FrmDLLName = TestConfig.FormDll
     End Sub
 
     ''' <summary>Makes cDir the workspace (the active project's folder).</summary>
@@ -213,7 +196,7 @@ Public Class CopyReplaceTests
         Dim cWork As String = CopySamples()
         Using oAddIn As New AddInFixture(AddressOf FormSetup)
             SetWorkspace(oAddIn.App, cWork)
-            File.WriteAllText(Path.ChangeExtension(FormDll, ".counter"), "0041")
+            File.WriteAllText(Path.ChangeExtension(TestConfig.FormDll, ".counter"), "0041")
 
             Dim oDoc = oAddIn.App.Documents.Add(Inventor.DocumentTypeEnum.kPartDocumentObject)
             oDoc.Save()

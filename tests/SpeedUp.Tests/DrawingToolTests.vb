@@ -34,32 +34,6 @@ Public Class DrawingToolTests
         Return oSet.Elements("Property").Where(Function(p) CStr(p.Attribute("Name")) = cName).Select(Function(p) CStr(p.Attribute("Value"))).SingleOrDefault()
     End Function
 
-    ''' <summary>
-    ''' The customer form DLL with a .config that names the print-date property. The add-in keeps the
-    ''' DLL it loaded first for the whole process: when it is loaded already, its own .config gets the key.
-    ''' </summary>
-    Private Shared Function FormDll(cKey As String, cValue As String) As String
-        Dim oLoaded = AppDomain.CurrentDomain.GetAssemblies().FirstOrDefault(Function(a) a.GetName().Name = "CustomerForm")
-        Dim cDll As String
-        If oLoaded IsNot Nothing Then
-            cDll = oLoaded.Location
-        Else
-            Dim cRoot = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            While Not Directory.Exists(Path.Combine(cRoot.FullName, "stubs", "CustomerForm"))
-                cRoot = cRoot.Parent
-            End While
-            Dim cBuilt = Directory.GetFiles(Path.Combine(cRoot.FullName, "stubs", "CustomerForm", "bin"), "CustomerForm.dll", SearchOption.AllDirectories).First()
-            cDll = Path.Combine(SampleDir(), "CustomerForm.dll")
-            File.Copy(cBuilt, cDll)
-        End If
-        Dim cConfig = Path.ChangeExtension(cDll, ".config")
-        Dim oXml = If(File.Exists(cConfig), XDocument.Load(cConfig), New XDocument(New XElement("configuration", New XElement("appSettings"))))
-        oXml.Root.Element("appSettings").Elements("add").Where(Function(a) CStr(a.Attribute("key")) = cKey).Remove()
-        oXml.Root.Element("appSettings").Add(New XElement("add", New XAttribute("key", cKey), New XAttribute("value", cValue)))
-        oXml.Save(cConfig)
-        Return cDll
-    End Function
-
 #End Region
 
 #Region "A13, A14, A15: tables and note on the sheet"
@@ -250,7 +224,7 @@ Public Class DrawingToolTests
     Public Sub PrintDate_PrintingADrawing_StampsTheNamedProperty()
         Dim cDir = SampleDir()
         Dim cFile = Path.Combine(cDir, "Passungen.idw")
-        Dim cDll = FormDll("DRUCKDATUM", "Druckdatum")
+        Dim cDll = TestConfig.FormDll
         Using oAddIn As New AddInFixture(Sub(c)
                                              c.Inv.PrtMode = True
                                              c.Inv.FrmDLLName = cDll

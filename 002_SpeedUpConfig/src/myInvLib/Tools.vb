@@ -120,7 +120,7 @@ Module Tools
             Exit Sub
         End If
 
-        Dim myProps As PropsCls = New PropsCls(oInvDoc)
+        Dim myProps As InvPropsCls = New InvPropsCls(oInvDoc)
 
         Dim xml As myLib.xmlEditHelper = New myLib.xmlEditHelper(cConfig)
         Dim myListArray As ArrayList
@@ -138,7 +138,7 @@ Module Tools
 
 
         ' Any value other than "JA" removes all seven properties.
-        If myProps.Item(myListArray.Item(0), , PropsCls.ValExpEnum.Expression) = "JA" Then
+        If myProps(myListArray.Item(0), , InvPropsCls.ValExpEnum.Expression) = "JA" Then
             ' Only the first body is measured, and a part without bodies throws here uncaught.
             Dim oTmpBREP As Inventor.SurfaceBody = oInvDoc.ComponentDefinition.SurfaceBodies.Item(1)
             Dim oTmpTrans As Inventor.TransientBRep = oInvDoc.Parent.TransientBRep
@@ -148,25 +148,25 @@ Module Tools
             Dim oBox As Inventor.Box = oTmpBRepBody.RangeBox
 
             'Bauteil-optimierte Boundarybox  
-            myProps.Item(myListArray.Item(1), , PropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oBox.MaxPoint.X - oBox.MinPoint.X, "mm")
-            myProps.Item(myListArray.Item(2), , PropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oBox.MaxPoint.Y - oBox.MinPoint.Y, "mm")
-            myProps.Item(myListArray.Item(3), , PropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oBox.MaxPoint.Z - oBox.MinPoint.Z, "mm")
+            myProps(myListArray.Item(1), , InvPropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oBox.MaxPoint.X - oBox.MinPoint.X, "mm")
+            myProps(myListArray.Item(2), , InvPropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oBox.MaxPoint.Y - oBox.MinPoint.Y, "mm")
+            myProps(myListArray.Item(3), , InvPropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oBox.MaxPoint.Z - oBox.MinPoint.Z, "mm")
 
             'Bedarfs-optimierte Boundarybox (Rohdimension) 
             Dim oOrBox As Inventor.OrientedBox = oTmpBRepBody.OrientedMinimumRangeBox
-            myProps.Item(myListArray.Item(4), , PropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oOrBox.DirectionOne.Length, "mm")
-            myProps.Item(myListArray.Item(5), , PropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oOrBox.DirectionTwo.Length, "mm")
-            myProps.Item(myListArray.Item(6), , PropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oOrBox.DirectionThree.Length, "mm")
+            myProps(myListArray.Item(4), , InvPropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oOrBox.DirectionOne.Length, "mm")
+            myProps(myListArray.Item(5), , InvPropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oOrBox.DirectionTwo.Length, "mm")
+            myProps(myListArray.Item(6), , InvPropsCls.ValExpEnum.Expression) = oInvDoc.UnitsOfMeasure.GetStringFromValue(oOrBox.DirectionThree.Length, "mm")
 
             ' This rereads the six values just written, e.g. "25 mm" becomes "25", so it must stay
             ' after them.
-            If myProps.Item(cAbmassOhne, , PropsCls.ValExpEnum.Expression) = "ja" Then
-                myProps.Item(myListArray.Item(1), , PropsCls.ValExpEnum.Expression) = myProps.Item(myListArray.Item(1), , PropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
-                myProps.Item(myListArray.Item(2), , PropsCls.ValExpEnum.Expression) = myProps.Item(myListArray.Item(2), , PropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
-                myProps.Item(myListArray.Item(3), , PropsCls.ValExpEnum.Expression) = myProps.Item(myListArray.Item(3), , PropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
-                myProps.Item(myListArray.Item(4), , PropsCls.ValExpEnum.Expression) = myProps.Item(myListArray.Item(4), , PropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
-                myProps.Item(myListArray.Item(5), , PropsCls.ValExpEnum.Expression) = myProps.Item(myListArray.Item(5), , PropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
-                myProps.Item(myListArray.Item(6), , PropsCls.ValExpEnum.Expression) = myProps.Item(myListArray.Item(6), , PropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
+            If myProps(cAbmassOhne, , InvPropsCls.ValExpEnum.Expression) = "ja" Then
+                myProps(myListArray.Item(1), , InvPropsCls.ValExpEnum.Expression) = myProps(myListArray.Item(1), , InvPropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
+                myProps(myListArray.Item(2), , InvPropsCls.ValExpEnum.Expression) = myProps(myListArray.Item(2), , InvPropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
+                myProps(myListArray.Item(3), , InvPropsCls.ValExpEnum.Expression) = myProps(myListArray.Item(3), , InvPropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
+                myProps(myListArray.Item(4), , InvPropsCls.ValExpEnum.Expression) = myProps(myListArray.Item(4), , InvPropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
+                myProps(myListArray.Item(5), , InvPropsCls.ValExpEnum.Expression) = myProps(myListArray.Item(5), , InvPropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
+                myProps(myListArray.Item(6), , InvPropsCls.ValExpEnum.Expression) = myProps(myListArray.Item(6), , InvPropsCls.ValExpEnum.Expression).Replace("mm", "").Replace(" ", "")
             End If
 
         Else
