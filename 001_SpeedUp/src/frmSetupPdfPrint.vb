@@ -515,11 +515,11 @@ Public Class frmSetupPdfPrint
             For nPage As Integer = 1 To MyPdfLibrary.PageCount
                 MyPdfLibrary.SelectPage(nPage)
 
-                ' The key is height, then width, four digits each, e.g. 297 by 210 gives
-                ' "0297_0210", the same form the tooltip shows.
+                ' The key is width, then height, four digits each, as printing looks it up: a
+                ' page 297 wide and 210 high gives "0297_0210", the same form the tooltip shows.
                 Dim cBlattGroeße As String =
-                    myPdfLib.MyPdfCls.pt2mm(MyPdfLibrary.PageHeight).ToString("0000") + "_" +
-                    myPdfLib.MyPdfCls.pt2mm(MyPdfLibrary.PageWidth).ToString("0000")
+                    myPdfLib.MyPdfCls.pt2mm(MyPdfLibrary.PageWidth).ToString("0000") + "_" +
+                    myPdfLib.MyPdfCls.pt2mm(MyPdfLibrary.PageHeight).ToString("0000")
 
                 lGefunden = False
 

@@ -384,6 +384,33 @@ Public Class PdfTests
         Assert.Equal("002", aRows(1)(0))
     End Sub
 
+    <Fact>
+    Public Sub SetupPdfPrint_TakesTheDroppedPageSizeAsPrintingLooksItUp()
+        TestConfig.NewConfigFile()
+        DllNebenAddIn()
+        Dim oCfg As New myCfgCls(eDeploy.RunNormal)
+        Tabelle(oCfg, "PDF_PRT_001", {"001", "A4", "0210_0297", "", "", "", "", "", "", "", "", "", "Standard"})
+        Dim cPdf As String = A4Quer()
+
+        Dim frm As New Global.SpeedUp.frmSetupPdfPrint(oCfg)
+        Dim cFehler As String = ""
+        Dim seen = Bedienen(Sub() frm.ShowDialog(),
+                            Formular("frmSetupPdfPrint", Sub(f) f.BeginInvoke(Sub()
+                                                                                  Try
+                                                                                      Fallenlassen(Ctl(Of ListBox)(f, "lbSet"), cPdf)
+                                                                                      Ctl(Of Button)(f, "bt_Save").PerformClick()
+                                                                                  Catch ex As Exception
+                                                                                      cFehler = ex.ToString
+                                                                                  Finally
+                                                                                      If f.Visible Then f.DialogResult = DialogResult.Cancel
+                                                                                  End Try
+                                                                              End Sub)))
+        Assert.Equal("", cFehler)
+        Assert.Contains(seen, Function(s) s.EndsWith("Neu Blattgrößen gefunden - ergänzt !"))
+        ' A landscape A4 page is 297 wide and 210 high: the key printing looks up.
+        Assert.Equal("0210_0297;0297_0210", oCfg.ReadXmlArray("PDF_PRT_001")(0)(2))
+    End Sub
+
 #End Region
 
 End Class
