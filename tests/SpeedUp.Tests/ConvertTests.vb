@@ -56,30 +56,18 @@ Public Class ConvertTests
     Private Shared Function Klicken(action As Action, cForm As String, ParamArray cButtons As String()) As List(Of String)
         Dim seen As New List(Of String)
         Dim lDone As Boolean = False
-        Dim oTimer As New Timer() With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If Not frm.Modal OrElse Not frm.Visible Then Continue For
-                                        If frm.Name <> cForm Then
-                                            seen.Add(frm.Text)
-                                            frm.DialogResult = DialogResult.OK
-                                        ElseIf Not lDone Then
-                                            lDone = True
-                                            For Each cButton In cButtons
-                                                Dim oButton = frm.Controls.Find(cButton, True).Single()
-                                                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oButton, {EventArgs.Empty})
-                                            Next
-                                            frm.DialogResult = DialogResult.Cancel
-                                        End If
-                                    Next
-                                End Sub
-        oTimer.Start()
-        Try
-            action()
-        Finally
-            oTimer.Stop()
-            oTimer.Dispose()
-        End Try
+        Dialogs.Watch(action, Sub(frm)
+                                  If frm.Name <> cForm Then
+                                      seen.Add(frm.Text)
+                                      frm.DialogResult = DialogResult.OK
+                                  ElseIf Not lDone Then
+                                      lDone = True
+                                      For Each cButton In cButtons
+                                          Dialogs.Click(frm.Controls.Find(cButton, True).Single())
+                                      Next
+                                      frm.DialogResult = DialogResult.Cancel
+                                  End If
+                              End Sub)
         Assert.True(lDone, cForm & " wurde nicht geöffnet")
         Return seen
     End Function

@@ -41,29 +41,18 @@ Public Class CopyReplaceTests
     ''' </summary>
     Private Shared Function EditInForm(action As Action, cName As String, cValue As String) As List(Of String)
         Dim seen As New List(Of String)
-        Dim oTimer As New Timer() With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If Not frm.Modal OrElse Not frm.Visible Then Continue For
-                                        seen.Add(frm.Text)
-                                        Dim oGrid = TryCast(frm.Controls("dgv_Props"), DataGridView)
-                                        If oGrid Is Nothing Then
-                                            frm.DialogResult = DialogResult.OK
-                                            Continue For
-                                        End If
-                                        For Each oRow As DataGridViewRow In oGrid.Rows
-                                            If CStr(oRow.Cells(0).Value) = cName Then oRow.Cells(1).Value = cValue
-                                        Next
-                                        CType(frm.Controls("bt_Ok"), Button).PerformClick()
-                                    Next
-                                End Sub
-        oTimer.Start()
-        Try
-            action()
-        Finally
-            oTimer.Stop()
-            oTimer.Dispose()
-        End Try
+        Dialogs.Watch(action, Sub(frm)
+                                  seen.Add(frm.Text)
+                                  Dim oGrid = TryCast(frm.Controls("dgv_Props"), DataGridView)
+                                  If oGrid Is Nothing Then
+                                      frm.DialogResult = DialogResult.OK
+                                      Exit Sub
+                                  End If
+                                  For Each oRow As DataGridViewRow In oGrid.Rows
+                                      If CStr(oRow.Cells(0).Value) = cName Then oRow.Cells(1).Value = cValue
+                                  Next
+                                  CType(frm.Controls("bt_Ok"), Button).PerformClick()
+                              End Sub)
         Return seen
     End Function
 

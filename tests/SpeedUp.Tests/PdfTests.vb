@@ -83,35 +83,16 @@ Public Class PdfTests
     ''' </summary>
     Private Shared Function Bedienen(action As Action, ParamArray aForms As KeyValuePair(Of String, Action(Of Form))()) As List(Of String)
         Dim seen As New List(Of String)
-        Dim done As New HashSet(Of Form)
-        Dim oTimer As New Timer() With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If Not frm.Modal OrElse Not frm.Visible OrElse done.Contains(frm) Then Continue For
-                                        done.Add(frm)
-                                        Dim oForm = aForms.FirstOrDefault(Function(k) k.Key = frm.GetType().Name)
-                                        If oForm.Value IsNot Nothing Then
-                                            oForm.Value.Invoke(frm)
-                                        Else
-                                            Dim f = frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                            seen.Add(frm.Text & ": " & If(f IsNot Nothing, CStr(f.GetValue(frm)), Texte(frm)))
-                                            frm.DialogResult = DialogResult.OK
-                                        End If
-                                    Next
-                                End Sub
-        oTimer.Start()
-        Try
-            action()
-        Finally
-            oTimer.Stop()
-            oTimer.Dispose()
-        End Try
+        Dialogs.Watch(action, Sub(frm)
+                                  Dim oForm = aForms.FirstOrDefault(Function(k) k.Key = frm.GetType().Name)
+                                  If oForm.Value IsNot Nothing Then
+                                      oForm.Value.Invoke(frm)
+                                  Else
+                                      seen.Add(frm.Text & ": " & Dialogs.DialogText(frm))
+                                      frm.DialogResult = DialogResult.OK
+                                  End If
+                              End Sub)
         Return seen
-    End Function
-
-    Private Shared Function Texte(oCtl As Control) As String
-        If TypeOf oCtl Is frmExceptionInfo Then Return DirectCast(oCtl, frmExceptionInfo).ExceptionInfo.Exception.ToString
-        Return String.Join(" | ", oCtl.Controls.Cast(Of Control)().Select(Function(c) c.Text & " " & Texte(c)).Where(Function(t) t.Trim.Length > 0))
     End Function
 
     ''' <summary>Only the message boxes about the refused library key were shown.</summary>
