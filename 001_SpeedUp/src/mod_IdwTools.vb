@@ -577,7 +577,7 @@ Module mod_IdwTools
                 If oSymbol.Name = "Klammer Auf" Then oSymbol.Delete()
             Next
 
-            Return CType(oSymDef, Inventor.SketchedSymbolDefinition)
+            Return oSymDef.Item("Klammer Auf")
 
         Catch ex As Exception
 
@@ -613,14 +613,14 @@ Module mod_IdwTools
     Private Function KlammerZu(ByVal oDrawDoc As Inventor.DrawingDocument) As Inventor.SketchedSymbolDefinition
 
         Try
-            Dim oSymDef As Inventor.SketchedSymbolDefinition
+            Dim oSymDef As Inventor.SketchedSymbolDefinitions
             oSymDef = oDrawDoc.SketchedSymbolDefinitions
             ' löschen
             For Each oSymbol As Inventor.SketchedSymbol In oDrawDoc.ActiveSheet.SketchedSymbols
                 If oSymbol.Name = "Klammer Zu" Then oSymbol.Delete()
             Next
 
-            Return oSymDef
+            Return oSymDef.Item("Klammer Zu")
 
         Catch ex As Exception
 

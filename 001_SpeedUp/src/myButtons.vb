@@ -343,6 +343,7 @@ Class myButtons : Inherits myButton
                     ' in paths are removed.
                     cMP = _myInvEval.Eval(myIpartForm.VarianteEvalPfad)
                     cMP = myLib.MyTools.RemoveInvalidPathNameChars(cMP)
+                    System.IO.Directory.CreateDirectory(cMP)
                 Catch ex As Exception
                     myInvLib.myInvTools.SendToInfoWnd("Abgebrochen !!! : " & ex.Message)
                     myInvLib.myInvTools.SendToInfoWnd("Eintrag Datenbank : " & myIpartForm.VarianteEvalPfad)

@@ -108,6 +108,27 @@ Public Class CopyReplaceTests
     End Sub
 
     <Fact>
+    Public Sub CpyRepl1_LibraryMember_IsCopiedIntoItsNewVariantFolder()
+        Dim cLib As String = LibraryTests.CopyLibrary()
+        Using oAddIn As New AddInFixture(Sub(c)
+                                             LibraryTests.LibrarySetup(c, cLib)
+                                             FormSetup(c)
+                                         End Sub)
+            SetWorkspace(oAddIn.App, cLib)
+            Dim oIam = CType(oAddIn.App.Documents.Open(Path.Combine(cLib, "Baugruppe.iam")), Inventor.AssemblyDocument)
+            oIam.SelectSet.Select(oIam.ComponentDefinition.Occurrences(1))
+
+            ' The member has no drawing: the user goes on without one.
+            Dim seen = EditInForm(Sub() oAddIn.Run("SpeedUp:CpyRepl1"), "Werkstoff", "1.4571")
+
+            Assert.Equal(2, seen.Count)
+            Dim cCopy As String = Path.Combine(cLib, "Varianten", "Buchse-10,000.ipt")
+            Assert.True(File.Exists(cCopy))
+            Assert.Equal(cCopy, oIam.ComponentDefinition.Occurrences(1).Definition.Document.FullFileName.Replace("\", "/"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopyAndReplace_StopsWithoutSelectionOnExistingCopyAndWithoutFormDll()
         Dim cWork As String = CopySamples()
         Using oAddIn As New AddInFixture(AddressOf FormSetup)

@@ -88,13 +88,15 @@ Public Class DrawingToolTests
         Using oAddIn As New AddInFixture()
             Dim oDoc = oAddIn.App.Documents.Open(cFile)
             Assert.Empty(Dialogs.Answer(Sub() oAddIn.Run("SpeedUp:IdwOber")))
+            ' A second run replaces the brackets and keeps one definition of each name (checked below).
+            Assert.Empty(Dialogs.Answer(Sub() oAddIn.Run("SpeedUp:IdwOber")))
             oDoc.Save()
         End Using
 
         Dim oSaved = XDocument.Load(cFile)
         Dim oSheet = oSaved.Descendants("Sheet").Single()
-        ' Three symbols, the third a copy of the first: the note holds two.
-        Dim oNote = oSheet.Descendants("SurfaceTextureSymbol").Skip(3).ToList()
+        ' Three symbols, the third a copy of the first: the note holds two (the second run adds its own).
+        Dim oNote = oSheet.Descendants("SurfaceTextureSymbol").Skip(3).Take(2).ToList()
         Assert.Equal({"Ra 3,2|", "Ra 1,6|geschliffen"}, oNote.Select(Function(s) CStr(s.Attribute("MaximumRoughness")) & "|" & CStr(s.Attribute("ProductionMethod"))).ToArray())
         Assert.All(oNote, Sub(s) Assert.Equal("kMaterialRemovalRequiredSurfaceType", CStr(s.Attribute("SurfaceTextureType"))))
 
@@ -224,15 +226,15 @@ Public Class DrawingToolTests
     Public Sub PrintDate_PrintingADrawing_StampsTheNamedProperty()
         Dim cDir = SampleDir()
         Dim cFile = Path.Combine(cDir, "Passungen.idw")
-        Dim cDll = TestConfig.FormDll
+        ' The name set up in the setup program (Inv.PrtNam) is taken; no form DLL is needed.
         Using oAddIn As New AddInFixture(Sub(c)
                                              c.Inv.PrtMode = True
-                                             c.Inv.FrmDLLName = cDll
+                                             c.Inv.PrtNam = "Gedruckt"
                                          End Sub)
             ' A part is not stamped.
             Dim oPart = oAddIn.App.Documents.Open(Path.Combine(cDir, "Welle.ipt"))
             Assert.Empty(Dialogs.Answer(Sub() oAddIn.Run("AppFilePrintCmd")))
-            Assert.Throws(Of ArgumentException)(Function() oPart.PropertySets.Item(UserDefined).Item("Druckdatum"))
+            Assert.Throws(Of ArgumentException)(Function() oPart.PropertySets.Item(UserDefined).Item("Gedruckt"))
 
             Dim oDoc = oAddIn.App.Documents.Open(cFile)
             Assert.Empty(Dialogs.Answer(Sub() oAddIn.Run("AppFilePrintCmd")))
@@ -240,7 +242,7 @@ Public Class DrawingToolTests
             Assert.False(oDoc.Dirty)
             oDoc.Save()
         End Using
-        Dim dStamp = Date.Parse(SavedProp(cFile, "Druckdatum"))
+        Dim dStamp = Date.Parse(SavedProp(cFile, "Gedruckt"))
         Assert.InRange(dStamp, Date.Now.AddMinutes(-1), Date.Now)
     End Sub
 

@@ -7,7 +7,7 @@ Imports SpeedUp.myLib
 Public Class LibraryTests
 
     ''' <summary>A copy of Samples/Library in a folder of its own (the library root and the work folder).</summary>
-    Private Shared Function CopyLibrary() As String
+    Friend Shared Function CopyLibrary() As String
         Dim cDir As String = Path.Combine(Path.GetTempPath(), "SpeedUpLib_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(cDir)
         For Each cFile In Directory.GetFiles(TestConfig.Sample("Library"))
@@ -17,7 +17,7 @@ Public Class LibraryTests
     End Function
 
     ''' <summary>iPart mode on the library of cLib, with two property presets and two visible columns.</summary>
-    Private Shared Sub LibrarySetup(oCfg As myCfgCls, cLib As String)
+    Friend Shared Sub LibrarySetup(oCfg As myCfgCls, cLib As String)
         oCfg.Inv.iPartMode = True
         oCfg.Bib.BiboRoot = cLib
         oCfg.Bib.BibliotheksPfad = Path.Combine(cLib, "Bibliothek.xml")
@@ -25,6 +25,15 @@ Public Class LibraryTests
                                                             New String() {"E->kDescriptionDesignTrackingProperties", "Buchse gehärtet"}})
         oCfg.WriteXmlArray("IPARTS_INV", New ArrayList From {New String() {"COL01", "Benennung", "120"},
                                                             New String() {"COL02", "Norm", "80"}})
+    End Sub
+
+    ''' <summary>A user's drag of a row of the window with the left mouse button.</summary>
+    Private Shared Sub DragRow(frm As Global.SpeedUp.frm_SelectBibo, nRow As Integer)
+        Dim oRow = frm.dg_Liste.GetRowDisplayRectangle(nRow, False)
+        For Each oMove In {New With {.Name = "OnMouseDown", .X = oRow.X + 2}, New With {.Name = "OnMouseMove", .X = oRow.X + 30}}
+            GetType(Control).GetMethod(oMove.Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(frm.dg_Liste, {New MouseEventArgs(MouseButtons.Left, 1, oMove.X, oRow.Y + 2, 0)})
+        Next
     End Sub
 
     Private Shared Function CustomProperty(oDoc As Inventor.Document, cName As String) As Object
@@ -36,6 +45,11 @@ Public Class LibraryTests
         Dim cLib As String = CopyLibrary()
         Using oAddIn As New AddInFixture(Sub(c) LibrarySetup(c, cLib))
             Dim frm = SpeedUp.SpeedUpSrv.IpartsDropFormular
+
+            ' No drag into a new assembly before it is saved (the row's part is missing: that drag would stop too).
+            oAddIn.App.Documents.Add(Inventor.DocumentTypeEnum.kAssemblyDocumentObject)
+            Assert.Equal({"SpeedUp Info ...: Baugruppe bitte erst speichern !"}, Dialogs.Answer(Sub() DragRow(frm, 1)))
+            Assert.False(frm.DropAktiv)
 
             ' The window lists the library with the configured columns, and the search filters it.
             Assert.Equal(2, frm.dg_Liste.Rows.Count)
@@ -91,13 +105,26 @@ Public Class LibraryTests
             oAddIn.App.CommandManager.StopActiveCommand()
             Assert.False(frm.DropAktiv)
 
-            ' Compute row: the properties of the document being edited are restored when the drop ends.
+            ' Compute row takes the selected member's factory, whatever library row was used last.
+            frm.dg_Liste.Rows(1).Selected = True
+            frm.Set_ClsVars(frm.dg_Liste.SelectedRows)
             oAddIn.Run("PartComputeiPartRowCtxCmd")
             Assert.True(frm.DropAktiv)
+            Assert.Equal("Buchse.ipt", Path.GetFileName(frm.iPartFullFileName))
+            ' The properties of the document being edited are restored when the drop ends.
             oIam.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}").Item("Werkstoff").Value = "geändert"
             oAddIn.App.CommandManager.StopActiveCommand()
             Assert.False(frm.DropAktiv)
             Assert.Equal("S235", CustomProperty(oIam, "Werkstoff"))
+            ' A later plain drop leaves them as they are.
+            oIam.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}").Item("Werkstoff").Value = "geändert"
+            frm.dg_Liste.ClearSelection()
+            frm.dg_Liste.Rows(0).Selected = True
+            frm.Set_ClsVars(frm.dg_Liste.SelectedRows)
+            oAddIn.Run("AssemblyPlaceDeselComponentCmd")
+            Assert.True(frm.DropKindAktiv)
+            oAddIn.App.CommandManager.StopActiveCommand()
+            Assert.Equal("geändert", CustomProperty(oIam, "Werkstoff"))
         End Using
 
         ' A factory that is not in the library database is reported, and no drop starts.

@@ -116,9 +116,10 @@ Namespace SpeedUp
                     myInvTools.SendToInfoWnd("Formular : " & _myCfg.Inv.FrmDLLName)
                 End If
 
-                ' The debug file is looked up as FullXmlFileName followed by "\SpeedUp.sic".
-                If IO.File.Exists(_myCfg.FullXmlFileName & "\SpeedUp.sic") Then
-                    myInvTools.SendToInfoWnd("Debug . : " & _myCfg.FullXmlFileName & "\SpeedUp.sic")
+                ' The debug file is the SpeedUp.sic beside the add-in, which LgSpdUp loads.
+                Dim cSic As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\SpeedUp.sic"
+                If IO.File.Exists(cSic) Then
+                    myInvTools.SendToInfoWnd("Debug . : " & cSic)
                     Select Case LgSpdUp.Main.Level
                         Case SI.Level.Debug
                             myInvTools.SendToInfoWnd("Debug . : Debug")
@@ -187,7 +188,8 @@ Namespace SpeedUp
 
                             Try
                                 LgSpdUp.Main.LogMessage("OnActivateCommand: " & commandName & " " & context.Count.ToString)
-                                Dim myStr As String = CStr(myButtons.GetDllInfo("DRUCKDATUM", _myCfg))
+                                Dim myStr As String = _myCfg.Inv.PrtNam
+                                If myStr = "" Then myStr = CStr(myButtons.GetDllInfo("DRUCKDATUM", _myCfg))
                                 mod_PrintDate.SetPrintDate(_oApp.ActiveDocument, myStr)
                             Catch ex As System.Exception
                             End Try
@@ -223,6 +225,7 @@ Namespace SpeedUp
 
 
                     _frmDrop.DropAktiv = True
+                    _frmDrop.iPartFullname = oRefFileDesc.FullFileName
 
                     ' Snapshots the properties of the document being edited. The kDefaultCommand
                     ' branch of OnStopCommand restores them when the drop ends.
@@ -297,6 +300,7 @@ Namespace SpeedUp
                             _frmDrop.DropAktiv = False
                             If Not IsNothing(_propSave) Then
                                 _propSave.Restore()
+                                _propSave = Nothing
                             End If
                             myInvTools.SendToInfoWnd("Bibliothek iPart Ende ...")
                         End If
@@ -1062,6 +1066,11 @@ Namespace SpeedUp
                             CmdDisable()
                         End If
 
+                        ' A new assembly is not saved yet: no library drop until it is.
+                        If _myCfg.Inv.iPartMode AndAlso oDoc.DocumentType = DocumentTypeEnum.kAssemblyDocumentObject Then
+                            _frmDrop.NotSavedIAM = True
+                        End If
+
                         If oDoc.DocumentType = DocumentTypeEnum.kDrawingDocumentObject Then
                             Try
                                 ' A second new drawing while the flag is armed disarms it instead
@@ -1109,8 +1118,9 @@ Namespace SpeedUp
                     myInvTools.SendToInfoWnd("Formular : " & _myCfg.Inv.FrmDLLName)
                 End If
 
-                If IO.File.Exists(_myCfg.FullXmlFileName & "\SpeedUp.sic") Then
-                    myInvTools.SendToInfoWnd("Debug . : " & _myCfg.FullXmlFileName & "\SpeedUp.sic")
+                Dim cSic As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\SpeedUp.sic"
+                If IO.File.Exists(cSic) Then
+                    myInvTools.SendToInfoWnd("Debug . : " & cSic)
                     Select Case LgSpdUp.Main.Level
                         Case SI.Level.Debug
                             myInvTools.SendToInfoWnd("Debug . : Debug")
