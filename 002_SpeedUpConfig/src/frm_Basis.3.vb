@@ -14,6 +14,8 @@ Imports System.ComponentModel
 Imports System.Management
 Imports SpeedUp_Config.myCnvLib
 
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SpeedUpConfig.Tests")>
+
 Partial Public Class frm_Basis
     Inherits System.Windows.Forms.Form
 
@@ -61,8 +63,10 @@ Partial Public Class frm_Basis
 
 
 
-    Private Sub frm_Base_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim lOk As Boolean = False
+    ''' <summary>
+    ''' What the program needs before the licence check: the configuration and the logging set-up.
+    ''' </summary>
+    Friend Sub Prepare()
         ' While _lLoad is True the CheckedChanged handlers leave the config alone, so filling the
         ' controls from the config below does not write the same values straight back.
         _lLoad = True
@@ -74,7 +78,11 @@ Partial Public Class frm_Basis
 
         Si.LoadConfiguration(cDir & "\SpeedUp.sic")    ' kann nach Parameter Ordner auch nur auf NAS liegen
         _myCfg = New myLib.myCfgCls(eDeploy.RunNormal)
+    End Sub
 
+    Private Sub frm_Base_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim lOk As Boolean = False
+        Prepare()
 
         If _myCfg.Inv.FrmMode Then  ' Liz. über Formular ???
             Dim cCnp As String = CStr(myButtons.GetComputerNamen(_myCfg))
@@ -110,6 +118,14 @@ Partial Public Class frm_Basis
             lb_PCNAME.Text = Environment.MachineName
         End If
 
+        FillTabs()
+    End Sub
+
+    ''' <summary>
+    ''' Everything the program sets up behind the licence check: log entries, status bar and the tabs
+    ''' filled from the configuration.
+    ''' </summary>
+    Friend Sub FillTabs()
         myTools.UserValueSave("WHDL", "0")
 
         Dim oNAme = Assembly.GetExecutingAssembly().GetName()
