@@ -326,9 +326,8 @@ Partial Public Class frm_Basis
         Select Case sender.selectedtab.name.ToString.ToLower
             Case "tab_base"
             Case "tab_disable"
-                ' BuildDbCmd adds rows without clearing the table, so _lInIConv limits this set-up
-                ' to the first visit of the tab. Checking the box fills the table through its
-                ' CheckedChanged handler.
+                ' _lInIConv limits this set-up to the first visit of the tab. Checking the box fills
+                ' the table through its CheckedChanged handler.
                 If Not _lInIConv Then
                     cb_modDisCmd.Checked = _myCfg.Inv.DisMode ' Disable cmds visibel
                     _lInIConv = True
@@ -628,6 +627,7 @@ Partial Public Class frm_Basis
         Dim _myDisCmds = _myCfg.Inv.DisCmdList
 
         Try
+            _myCmdDb.Clear()
 
             ' The columns are created only once. Their order matters: index 0 is the check flag
             ' and index 3 the InternalName, which Ok_Click reads.
