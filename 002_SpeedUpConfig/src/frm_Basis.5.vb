@@ -202,8 +202,7 @@ Partial Public Class frm_Basis
         End Try
 
         If _oApp Is Nothing Then
-            Dim oAppType As Type = Type.GetTypeFromProgID("Inventor.Application")
-            _oApp = CType(Activator.CreateInstance(oAppType), Inventor.Application)
+            _oApp = CType(CreateObject("Inventor.Application"), Inventor.Application)
             _oApp.Visible = False
             bInvStarted = True
         End If
