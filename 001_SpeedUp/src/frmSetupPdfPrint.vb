@@ -189,6 +189,7 @@ Public Class frmSetupPdfPrint
         SaveMaske()
 
         ' SaveMaske runs first so the edits in the mask reach _aPDF_Set before it is written.
+        _myCfg._Dirty = True
         _myCfg.WriteXmlArray(_cPdf_SetNr, _aPDF_Set)
 
         Hide()
