@@ -42,6 +42,8 @@ Public Class SetupConfigTests
     ''' job's steps, a Sub of this class that ends in the program's own End.
     ''' </summary>
     Public Shared Sub Main(args As String())
+        ' Mono's file dialogs start in the desktop folder, which Windows always has.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop, Environment.SpecialFolderOption.DoNotVerify))
         MyTools.UserValueSave(myCfgCls.RegKeyName, args(1))
         GetType(SetupConfigTests).GetMethod(args(0), BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {Basis()})
     End Sub
