@@ -117,9 +117,8 @@ Namespace SpeedUp
                 End If
 
                 ' The debug file is the SpeedUp.sic beside the add-in, which LgSpdUp loads.
-                Dim cSic As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\SpeedUp.sic"
-                If IO.File.Exists(cSic) Then
-                    myInvTools.SendToInfoWnd("Debug . : " & cSic)
+                If IO.File.Exists(LgSpdUp.SicFile) Then
+                    myInvTools.SendToInfoWnd("Debug . : " & LgSpdUp.SicFile)
                     Select Case LgSpdUp.Main.Level
                         Case SI.Level.Debug
                             myInvTools.SendToInfoWnd("Debug . : Debug")
@@ -1118,9 +1117,8 @@ Namespace SpeedUp
                     myInvTools.SendToInfoWnd("Formular : " & _myCfg.Inv.FrmDLLName)
                 End If
 
-                Dim cSic As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\SpeedUp.sic"
-                If IO.File.Exists(cSic) Then
-                    myInvTools.SendToInfoWnd("Debug . : " & cSic)
+                If IO.File.Exists(LgSpdUp.SicFile) Then
+                    myInvTools.SendToInfoWnd("Debug . : " & LgSpdUp.SicFile)
                     Select Case LgSpdUp.Main.Level
                         Case SI.Level.Debug
                             myInvTools.SendToInfoWnd("Debug . : Debug")

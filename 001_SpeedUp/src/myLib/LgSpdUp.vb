@@ -15,12 +15,14 @@ Namespace myLib
 	Private Shared ReadOnly FMain As Session
 		Private Shared ReadOnly FSi As SmartInspect
 
+	''' <summary>The configuration file that is loaded: SpeedUp.sic in the folder of this assembly.</summary>
+	Public Shared ReadOnly SicFile As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\SpeedUp.sic"
+
 	Shared Sub New()
 
 		' SpeedUp.sic is read from the folder of this assembly, not from the working directory.
-		Dim _Path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 		FSi = New SmartInspect("SpeedUp")
-		FSi.LoadConfiguration(_Path & "\SpeedUp.sic")
+		FSi.LoadConfiguration(SicFile)
 
 		'
 		' Create "Main" session
