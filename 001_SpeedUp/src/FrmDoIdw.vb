@@ -85,8 +85,8 @@ Public Class FrmDoIdw
       ' These lines run after the config values above, so a sheet without a parts list always
       ' disables STP and 3D PDF.
       cb_StampZeil.Enabled = (mDrawSheet.PartsLists.Count <> 0)
-      cb_MitSTP.Enabled = (mDrawSheet.PartsLists.Count <> 0)
-      cb_MitPDF3D.Enabled = (mDrawSheet.PartsLists.Count <> 0)
+      cb_MitSTP.Enabled = _myCfg.Pdf.StpMode AndAlso (mDrawSheet.PartsLists.Count <> 0)
+      cb_MitPDF3D.Enabled = _myCfg.Pdf.PDF3DMode AndAlso (mDrawSheet.PartsLists.Count <> 0)
 
       ' Inventor collections are 1-based. With no parts list this throws, and the empty Catch
       ' leaves _aDbProp and cb_Flt_Props empty.
@@ -333,10 +333,10 @@ Public Class FrmDoIdw
     ' Ok_Click never sets cb_PdfPrt.Tag, so the caller relies on this handler and the Load code.
     cb_PdfPrt.Tag = _aPdfPrtHelpNr(cb_PdfPrt.SelectedIndex)
 
-    cb_MitDXF.Enabled = True
-    cb_MitXLS.Enabled = True
-    cb_MitSTP.Enabled = (mDrawSheet.PartsLists.Count <> 0)
-    cb_MitPDF3D.Enabled = (mDrawSheet.PartsLists.Count <> 0)
+    cb_MitDXF.Enabled = _myCfg.Pdf.DxfMode
+    cb_MitXLS.Enabled = _myCfg.Pdf.XlsMode
+    cb_MitSTP.Enabled = _myCfg.Pdf.StpMode AndAlso (mDrawSheet.PartsLists.Count <> 0)
+    cb_MitPDF3D.Enabled = _myCfg.Pdf.PDF3DMode AndAlso (mDrawSheet.PartsLists.Count <> 0)
 
     cb_StampKopf.Visible = True
     cb_StampZeil.Visible = True
