@@ -76,7 +76,7 @@ Public Class frm_Do_IAM
 #Enable Warning BC42105 ' Funktionswerte erreichen möglicherweise nicht das Ende der Funktion, wenn kein Wert zurückgegeben wird.
 
     Private Sub Enable_ok(sender As Object, e As EventArgs) Handles rb_Struktur.CheckedChanged, rb_ModelData.CheckedChanged, rb_PartOnly.CheckedChanged
-        bt_Ok.Enabled = True
+        bt_Ok.Enabled = Not rb_Flt_Prop.Checked OrElse tb_Flt_Props.Text.Length <> 0
     End Sub
 
     ''' <summary>
@@ -189,6 +189,7 @@ Public Class frm_Do_IAM
         Else
             Try
                 cb_StampRow.Text = sTxt
+                If cb_StampRow.SelectedIndex < 0 Then cb_StampRow.SelectedIndex = 0
             Catch ex As Exception
                 cb_StampRow.SelectedIndex = 0
             End Try
@@ -210,6 +211,7 @@ Public Class frm_Do_IAM
         Else
             Try
                 cb_StampHead.Text = sTxt
+                If cb_StampHead.SelectedIndex < 0 Then cb_StampHead.SelectedIndex = 0
             Catch ex As Exception
                 cb_StampHead.SelectedIndex = 0
             End Try
