@@ -1082,7 +1082,7 @@ Namespace SpeedUp
                                     ' ElementAtOrDefault returns Nothing and ToString throws. The
                                     ' exception is swallowed, and the flag stays False.
                                     Dim myActionName As String = CType(context, IEnumerable).Cast(Of Object)().ElementAtOrDefault(0).ToString
-                                    If myActionName.ToUpper.IndexOf("IDW") > 0 Then
+                                    If myActionName.ToUpper.IndexOf("IDW") >= 0 Then
                                         _lIdwAutoSave = True
                                     End If
                                 End If
