@@ -80,8 +80,8 @@ Public Class frmSetupPdfPrint
         For Each cPrinter As String In Drawing.Printing.PrinterSettings.InstalledPrinters
             cb_Printer.Items.Add(cPrinter)
         Next
-        ' With no printer installed there is no index 0 and this throws.
-        cb_Printer.SelectedIndex = 0
+        ' With no printer installed the list stays empty and nothing is selected.
+        If cb_Printer.Items.Count > 0 Then cb_Printer.SelectedIndex = 0
 
 
         '## Einstellungen
@@ -171,6 +171,7 @@ Public Class frmSetupPdfPrint
 
         Dim xmlEdit As New xmlEditForm
         xmlEdit.ShowDialog()
+        xmlEdit.Dispose()
 
 
     End Sub
@@ -280,12 +281,14 @@ Public Class frmSetupPdfPrint
             Dim cSetName As String = lbSet.Items(lbSet.SelectedIndex).ToString
 
             'gesuchten Indez finden ...
-            For nIndex = 0 To _aPDF_Set.Count
+            For nIndex = 0 To _aPDF_Set.Count - 1
                 ' Sets are matched by the number in column 0, the value lbSet shows.
                 If _aPDF_Set(nIndex)(0) = cSetName Then
                     Exit For
                 End If
             Next
+
+            If nIndex = _aPDF_Set.Count Then nIndex = lbSet.SelectedIndex
 
             _aPDF_Set.RemoveAt(nIndex)
 
@@ -368,6 +371,8 @@ Public Class frmSetupPdfPrint
         ' non-numeric value gives "001".
         sStr = (Val(sStr) + 1).ToString("000")
 
+        SaveMaske()
+
         _aPDF_Set.Add(New String() {sStr, "neues Set", "Media Box angeben ..", "Drucker wählen.. ", " ", " ", " ", " ", " ", " ", " ", " ", " "})
 
         NeueMaske(_cPdf_SetNr)
@@ -400,6 +405,13 @@ Public Class frmSetupPdfPrint
             _myCfg.AddColumn(sStr, "COL11", "String")
             _myCfg.AddColumn(sStr, "COL12", "String")
             _myCfg.AddColumn(sStr, "COL13", "String")
+
+            If _lChange Then
+                If MessageBox.Show("Einstellungen speichern ? ", "Frage ..", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+                    SaveMaske()
+                    _myCfg.WriteXmlArray(_cPdf_SetNr, _aPDF_Set)
+                End If
+            End If
 
             _cPdf_SetNr = sStr
             _aPDF_Set.Clear()
@@ -436,9 +448,9 @@ Public Class frmSetupPdfPrint
                 SaveMaske()
 
                 _myCfg.WriteXmlArray(_cPdf_SetNr, _aPDF_Set)
-
-                _lChange = False
             End If
+
+            _lChange = False
         End If
 
         ' Reloads from the configuration, so edits the user chose not to save are dropped.
@@ -508,6 +520,7 @@ Public Class frmSetupPdfPrint
             Dim MyPdfLibrary As PDFLibrary_12 = myPdfLib.MyPdfCls.GetPdfLibrary_12()
 
             Dim lGefunden As Boolean = False
+            Dim lNeu As Boolean = False
 
             MyPdfLibrary.SetMeasurementUnits(1)        '## (1="mm")
             ' Only the first dropped file is read.
@@ -534,12 +547,13 @@ Public Class frmSetupPdfPrint
                     tb_MediaBox.Text = tb_MediaBox.Text + ";" + cBlattGroeße
 
                     _lChange = True
+                    lNeu = True
                 End If
 
             Next
 
-            ' lGefunden is reset on every page, so this message reflects only the last page.
-            If Not lGefunden Then
+            ' lNeu is set when any page added a size.
+            If lNeu Then
                 MessageBox.Show("Neu Blattgrößen gefunden - ergänzt !", "Info .", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 MessageBox.Show("Keine weiteren Blattgrößen gefunden !", "Info .", MessageBoxButtons.OK, MessageBoxIcon.Information)

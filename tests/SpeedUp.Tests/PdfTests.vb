@@ -378,6 +378,9 @@ Public Class PdfTests
         Dim seen = Bedienen(Sub() frm.ShowDialog(),
                             Formular("frmSetupPdfPrint", Sub(f) f.BeginInvoke(Sub()
                                                                                   Try
+                                                                                      ' A new set keeps the edit of the set shown.
+                                                                                      Ctl(Of TextBox)(f, "tb_Name").Text = "A4 quer"
+                                                                                      Ctl(Of Button)(f, "bt_Add_Set").PerformClick()
                                                                                       Fallenlassen(Ctl(Of ListBox)(f, "lbSet"), cPdf)
                                                                                       Ctl(Of Button)(f, "bt_Save").PerformClick()
                                                                                   Catch ex As Exception
@@ -389,7 +392,10 @@ Public Class PdfTests
         Assert.Equal("", cFehler)
         Assert.Contains(seen, Function(s) s.EndsWith("Neu Blattgrößen gefunden - ergänzt !"))
         ' A landscape A4 page is 297 wide and 210 high: the key printing looks up.
-        Assert.Equal("0210_0297;0297_0210", oCfg.ReadXmlArray("PDF_PRT_001")(0)(2))
+        Dim aRows As ArrayList = oCfg.ReadXmlArray("PDF_PRT_001")
+        Assert.Equal("0210_0297;0297_0210", aRows(0)(2))
+        Assert.Equal("A4 quer", aRows(0)(1))
+        Assert.Equal("002", aRows(1)(0))
     End Sub
 
 #End Region
