@@ -55,7 +55,7 @@ Public Class frm_BasSetup
 
     Private Sub bt_SelectPath_Click(sender As Object, e As EventArgs) Handles bt_SelectPath.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog() With {
-            .Filter = "Basis Configuration (" + _cCfgName + ")|" + _cCfgName + "|All Files(*.*)|",
+            .Filter = "Basis Configuration (" + _cCfgName + ")|" + _cCfgName + "|All Files(*.*)|*.*",
             .FilterIndex = 1
         }
         ' Uses the path stored at construction; without an existing file the dialog keeps its
