@@ -612,15 +612,14 @@ Public Class frm_CnvSetup
                 Dim myRow As DataRow = CType(rowEnumerator.Current, DataRow)
                 Dim tmpDaten(3) As String
 
-                ' The row is pre-filled with empty strings, so a failing cell and every cell after
-                ' it in that row are saved as "". For example, an empty "Alt" cell keeps column 0
-                ' and stores "", "", "" for columns 1 to 3.
+                ' The row is pre-filled with empty strings. An empty cell (DBNull) is saved as ""
+                ' and the other cells of that row keep their values.
                 tmpDaten = {"", "", "", ""}
                 Try
-                    tmpDaten(0) = CStr(myRow.Item(0))
-                    tmpDaten(1) = CStr(myRow.Item(1))
-                    tmpDaten(2) = CStr(myRow.Item(2))
-                    tmpDaten(3) = CStr(myRow.Item(3))
+                    tmpDaten(0) = myRow.Item(0).ToString()
+                    tmpDaten(1) = myRow.Item(1).ToString()
+                    tmpDaten(2) = myRow.Item(2).ToString()
+                    tmpDaten(3) = myRow.Item(3).ToString()
                 Catch ex As Exception
                 End Try
                 myReturn.Add(tmpDaten)
@@ -643,10 +642,10 @@ Public Class frm_CnvSetup
 
                 tmpDaten = {"", "", "", ""}
                 Try
-                    tmpDaten(0) = CStr(myRow.Item(0))
-                    tmpDaten(1) = CStr(myRow.Item(1))
-                    tmpDaten(2) = CStr(myRow.Item(2))
-                    tmpDaten(3) = CStr(myRow.Item(3))
+                    tmpDaten(0) = myRow.Item(0).ToString()
+                    tmpDaten(1) = myRow.Item(1).ToString()
+                    tmpDaten(2) = myRow.Item(2).ToString()
+                    tmpDaten(3) = myRow.Item(3).ToString()
                 Catch ex As Exception
                 End Try
                 myReturn.Add(tmpDaten)
@@ -736,5 +735,6 @@ Public Class frm_CnvSetup
         tmp.Filename = _myCfg.FullXmlFileName
         tmp.Tabelle = ""
         tmp.ShowDialog()
+        tmp.Dispose()
     End Sub
 End Class
