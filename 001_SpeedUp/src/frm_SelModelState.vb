@@ -89,13 +89,13 @@ Public Class frm_SelModelState
             aTemp = tb_Suche.Text.Split(";")
 
             Dim sSuchest As String
-            sSuchest = "( " & sSuchString.Replace("#SUCHE#", aTemp(0).Replace("'", "''")) & " )"
+            sSuchest = "( " & sSuchString.Replace("#SUCHE#", EscapeLike(aTemp(0))) & " )"
             ' With several terms every term, including the first again, is joined with "and". For
             ' "ab;c" this gives ( COL01 like '%ab%' )and ( ... '%ab%' )and ( ... '%c%' ). An empty
             ' box gives '%%', which matches all rows.
             If aTemp.Count > 1 Then
                 For Each s As String In aTemp
-                    sSuchest = sSuchest & "and ( " & sSuchString.Replace("#SUCHE#", s.Replace("'", "''")) & " )"
+                    sSuchest = sSuchest & "and ( " & sSuchString.Replace("#SUCHE#", EscapeLike(s)) & " )"
                 Next
             End If
 
@@ -120,7 +120,22 @@ Public Class frm_SelModelState
     End Sub
 
     Private Sub tb_Suche_Leave(sender As Object, e As EventArgs) Handles tb_Suche.Leave
-        tbsuche.Add(tb_Suche)
+        If tbsuche IsNot Nothing Then tbsuche.Add(tb_Suche)
     End Sub
+
+    Private Function EscapeLike(s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In s
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
 
 End Class
