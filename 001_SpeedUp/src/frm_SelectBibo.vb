@@ -323,8 +323,8 @@ Public Class frm_SelectBibo
 
             _ciPartFullFileName = cBiboRoot & cMutterPfad.ToString.TrimEnd.TrimStart &
                                     "\" & cMutterName.ToString.TrimEnd.TrimStart
-            _cVarianteEvalPfad = cTochterPfad
-            _cVarianteEvalFile = cTochterName
+            _cVarianteEvalPfad = cTochterPfad.ToString
+            _cVarianteEvalFile = cTochterName.ToString
             _cBrowserName = cBrowserName.ToString
 
             Select Case cArt
@@ -569,6 +569,8 @@ Public Class frm_SelectBibo
 #End Region
 
     Private Sub tb_Suche_Leave(sender As Object, e As EventArgs) Handles tb_Suche.Leave
-        tbsuche.Add(tb_Suche)
+        If tbsuche IsNot Nothing Then
+            tbsuche.Add(tb_Suche)
+        End If
     End Sub
 End Class
