@@ -32,7 +32,9 @@ Public Class frm_Select_Bom
 
         For j = 0 To dgv.Columns.Count - 1
 
-            FormBreite += dgv.Columns(j).Width
+            If dgv.Columns(j).Visible Then
+                FormBreite += dgv.Columns(j).Width
+            End If
 
             If j > 0 Then
                 dgv.Columns(j).ReadOnly = True
@@ -40,7 +42,7 @@ Public Class frm_Select_Bom
 
         Next
 
-        dgv.Width = FormBreite
+        Me.ClientSize = New Size(FormBreite, Me.ClientSize.Height)
 
 
     End Sub
