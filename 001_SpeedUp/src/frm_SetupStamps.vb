@@ -26,6 +26,11 @@ Public Class frm_SetupStamps
 
     Dim _cPreViewFilename As String
 
+    ''' <summary>
+    ''' Stamped preview copies, deleted when the dialog is disposed.
+    ''' </summary>
+    Dim _aPreViewCopies As New ArrayList
+
   
     Dim _myCfg As myLib.myCfgCls
 
@@ -221,6 +226,14 @@ Public Class frm_SetupStamps
         '' Form Position und Größe sichern
         myLib.MyTools.PositionSave(Me, CFrmName)
     End Sub
+    Private Sub SetupStamps_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+        For Each cFile As String In _aPreViewCopies
+            Try
+                System.IO.File.Delete(cFile)
+            Catch exDel As Exception
+            End Try
+        Next
+    End Sub
     Private Sub SetupStamp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '' Form Position und Größe lesen
         myLib.MyTools.PositionLoad(Me, CFrmName)
@@ -262,11 +275,7 @@ Public Class frm_SetupStamps
 
         If dr = Windows.Forms.DialogResult.Yes Then
 
-            Dim cFind As String = lbSet.Items(lbSet.SelectedIndex).ToString
-            Dim nStamp As Integer
-            For nStamp = 0 To _aStampSet.Count
-                If _aStampSet(nStamp)(0) = cFind Then Exit For
-            Next
+            Dim nStamp As Integer = lbSet.SelectedIndex
 
             _aStampSet.RemoveAt(nStamp)
             _lChange = True
@@ -330,7 +339,7 @@ Public Class frm_SetupStamps
             SetBox.Text = _cStampSetName
         End If
 
-        If lbSatz.Items.Count > 1 Then
+        If lbSet.Items.Count > 1 Then
             bt_Del_Set.Enabled = True
         Else
             bt_Del_Set.Enabled = False
@@ -352,7 +361,7 @@ Public Class frm_SetupStamps
     ''' <summary>
     ''' Only user edits count as changes; loads set _lFormLoad first.
     ''' </summary>
-    Private Sub Name_TextChanged(sender As Object, e As System.EventArgs) Handles tb_MediaBox.TextChanged, tb_Name.TextChanged, rtb_Edit.TextChanged, tb_Y.TextChanged, tb_X.TextChanged
+    Private Sub Name_TextChanged(sender As Object, e As System.EventArgs) Handles tb_MediaBox.TextChanged, tb_Name.TextChanged, rtb_Edit.TextChanged, tb_Y.TextChanged, tb_X.TextChanged, tb_Size.TextChanged, tb_Faktor.TextChanged
         If _lFormLoad = False Then
             _lChange = True
         End If
@@ -559,13 +568,15 @@ Public Class frm_SetupStamps
             Dim cTempPdf As String
             ' GetTempFileName creates an empty .TMP file. The copy goes to the same path,
             ' upper-cased, with .PDF in its place.
-            cTempPdf = System.IO.Path.GetTempFileName
-            cTempPdf = cTempPdf.ToUpper.Replace(".TMP", ".PDF")
+            Dim cTempTmp As String = System.IO.Path.GetTempFileName
+            cTempPdf = cTempTmp.ToUpper.Replace(".TMP", ".PDF")
 
 
             ' The stamp is applied to this copy only; the dropped file is left untouched.
             ' _cPreViewFilename is set only by a drop, which also makes bt_PreView visible.
             System.IO.File.Copy(_cPreViewFilename, cTempPdf)
+            _aPreViewCopies.Add(cTempPdf)
+            System.IO.File.Delete(cTempTmp)
 
 
             myPdfLib.MyPdfCls.StampFile(cTempPdf, _myCfg, _cStampSetNr, log)
@@ -585,6 +596,7 @@ Public Class frm_SetupStamps
             log.WriteLog(Gurock.SmartInspect.SiAuto.Main, Nothing)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Fehler ...", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

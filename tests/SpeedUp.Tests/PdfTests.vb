@@ -336,14 +336,18 @@ Public Class PdfTests
         DllNebenAddIn()
         Dim oCfg As New myCfgCls(eDeploy.RunNormal)
         Tabelle(oCfg, "PDF_STAMP_001", {"001", "A4", "0210_0297", "DRAWTEXT(0, 0, ""Freigabe"")", "10", "10", "1", "Freigabe"})
+        Tabelle(oCfg, "PDF_STAMP_002", {"001", "A4", "0210_0297", "DRAWTEXT(0, 0, ""Geprüft"")", "10", "10", "1", "Geprüft"})
         oCfg.save()
         Dim cPdf As String = A4Quer()
 
         Dim frm As New Global.SpeedUp.frm_SetupStamps(oCfg)
         Dim cFehler As String = ""
+        Dim lLoeschen As Boolean = True
         Dim seen = Bedienen(Sub() frm.ShowDialog(),
                             Formular("frm_SetupStamps", Sub(f) f.BeginInvoke(Sub()
                                                                                  Try
+                                                                                     ' The only row of a stamp set cannot be deleted.
+                                                                                     lLoeschen = Ctl(Of Button)(f, "bt_Del_Set").Enabled
                                                                                      Ctl(Of Button)(f, "bt_Add_Set").PerformClick()
                                                                                      Fallenlassen(Ctl(Of ListBox)(f, "lbSet"), cPdf)
                                                                                      Ctl(Of Button)(f, "bt_Save").PerformClick()
@@ -355,6 +359,7 @@ Public Class PdfTests
                                                                                  End Try
                                                                              End Sub)))
         Assert.Equal("", cFehler)
+        Assert.False(lLoeschen)
         Assert.Contains(seen, Function(s) s.EndsWith("Neu Blattgrößen gefunden - ergänzt !"))
         Assert.Contains(seen, Function(s) s.EndsWith("Einstellungen gespeichert!"))
 
