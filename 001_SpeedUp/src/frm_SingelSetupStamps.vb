@@ -29,8 +29,9 @@ Public Class frm_SingelSetupStamps
     End Sub
 
     Private Sub bt_SetupStamp_Click(sender As Object, e As EventArgs) Handles bt_SetupStamp.Click
-        Dim frm As New frm_SetupStamps(_myCfg)
-        frm.ShowDialog()
+        Using frm As New frm_SetupStamps(_myCfg)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub bt_Fertig_Click(sender As Object, e As EventArgs) Handles bt_Fertig.Click
