@@ -41,6 +41,7 @@ Public Class frm_StandardBorder
 
         ' CLng throws InvalidCastException on empty or non-numeric text and rounds halves to even,
         ' so "2.5" becomes 2.
+        Try
         iStdRahmen.HorizontalZoneCount = CLng(Me.tb_HorzZone.Text)
 
         ' If none of the three buttons is checked, the mode keeps its default 0, which is no
@@ -61,6 +62,10 @@ Public Class frm_StandardBorder
         iStdRahmen.TopMargin = CDbl(Me.tb_TopM.Text)
         iStdRahmen.RightMargin = CDbl(Me.tb_RigM.Text)
         iStdRahmen.LeftMargin = CDbl(Me.tb_LefM.Text)
+        Catch ex As InvalidCastException
+            MsgBox("Bitte gültige Zahlen für Zonen und Ränder eingeben.")
+            Exit Sub
+        End Try
         ' Text returns whatever is typed, so these names need not match a list entry.
         iStdRahmen.TextStyleN = Me.cb_TextStil.Text
 
