@@ -244,6 +244,7 @@ Class myButtons : Inherits myButton
             myAboutDlg.AppDetailsButton = True
 
             myAboutDlg.ShowDialog()
+            myAboutDlg.Dispose()
 
             myAboutDlg = Nothing
         End Using
@@ -442,6 +443,7 @@ Class myButtons : Inherits myButton
             If System.IO.File.Exists(cMP & "\" & cMV) Then
                 MessageBox.Show("Kopie liegt schon vor !", "Speedup ...", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Process.Start("explorer.exe", "/select," & cMP & "\" & cMV)
+                System.IO.File.Delete(cMP & "\" & cMF)
                 myInvLib.myInvTools.SendToInfoWnd("Kopie liegt schon vor ! Abgebrochen !!!")
                 _oApp.SilentOperation = False
                 Exit Sub
@@ -469,6 +471,8 @@ Class myButtons : Inherits myButton
                 retFrm = EditPropsFrm(myCfg, oDocOpen) 'Dokument editieren
                 oDocOpen.Save()
                 oDocOpen.Close(False)
+            Else
+                oDocOpen.Close(True)
             End If
 
             ' Without the form DLL, retFrm stays empty, so this branch also runs then: both copies
@@ -480,7 +484,8 @@ Class myButtons : Inherits myButton
                 Try
                     System.IO.File.Delete(cMP & "\" & cMF)
                     System.IO.File.Delete(cMP & "\" & cMV)
-                Catch
+                Catch ex As Exception
+                    myInvLib.myInvTools.SendToInfoWnd("Error in Copy und Replace ", ex)
                 End Try
 
                 _oApp.SilentOperation = False
