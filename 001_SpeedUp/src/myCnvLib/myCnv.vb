@@ -177,7 +177,7 @@ Public Class myCnv
   Public Sub IptResUpdate()
 
     Dim oPartDoc As Inventor.PartDocument
-    Dim oTplDoc As Inventor.PartDocument
+    Dim oTplDoc As Inventor.PartDocument = Nothing
 
 
     oPartDoc = TryCast(_oDoc, Inventor.PartDocument)
@@ -246,6 +246,7 @@ Public Class myCnv
 
     Catch ex As Exception
       System.Windows.Forms.MessageBox.Show("Das Update konnte nicht durchgeführt werden " & Err.Description, "Cnv", MessageBoxButtons.OK)
+      If oTplDoc IsNot Nothing Then oTplDoc.Close(True)
 
     End Try
 
@@ -257,7 +258,7 @@ Public Class myCnv
   Public Sub IamResUpdate()
 
     Dim oAsmDoc As Inventor.AssemblyDocument
-    Dim oTplDoc As Inventor.AssemblyDocument
+    Dim oTplDoc As Inventor.AssemblyDocument = Nothing
 
     oAsmDoc = TryCast(_oDoc, Inventor.AssemblyDocument)
     Try
@@ -318,6 +319,7 @@ Public Class myCnv
 
     Catch ex As Exception
       System.Windows.Forms.MessageBox.Show("Das Update konnte nicht durchgeführt werden" & Err.Description, "Cnv", MessageBoxButtons.OK)
+      If oTplDoc IsNot Nothing Then oTplDoc.Close(True)
 
     End Try
 
@@ -329,7 +331,7 @@ Public Class myCnv
   Public Sub IdwResUpdate()
 
     Dim oDrawDoc As Inventor.DrawingDocument
-    Dim oTplDrawDoc As Inventor.DrawingDocument
+    Dim oTplDrawDoc As Inventor.DrawingDocument = Nothing
 
     oDrawDoc = TryCast(_oDoc, Inventor.DrawingDocument)
     _oApp.StatusBarText = "Speedup - Drawing Resource update ...."
@@ -453,6 +455,7 @@ Public Class myCnv
 
     Catch ex As Exception
       System.Windows.Forms.MessageBox.Show("Das Update konnte nicht durchgeführt werden" & Err.Description, "Cnv", MessageBoxButtons.OK)
+      If oTplDrawDoc IsNot Nothing Then oTplDrawDoc.Close(True)
 
     End Try
 
