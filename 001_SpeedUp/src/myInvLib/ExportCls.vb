@@ -480,12 +480,13 @@ Namespace myInvLib
           Throw New Exception("INI Datei fehlt : " & _cParaFile)
         End If
 
+        oObjectTranslator.GetExportOptions(_oInvDoc, oOptions)
         ' This is set before the INI loop on purpose, so that the INI loop can still replace it.
         oOptions("FileOutputLocation") = _cZielFile
         _oIni.LoadFile(_cParaFile)
         ' A key is only assigned when the map already holds a value of matching type. The map
-        ' starts empty here apart from FileOutputLocation, so an INI key of that name can override
-        ' the target.
+        ' holds the add-in's export options and FileOutputLocation, so an INI key of that name can
+        ' override the target.
         For x As Integer = 0 To _oIni.Sections(0).Keys.Count - 1
           If Not _oIni.Sections(0).Keys(x).IsComment Then
             If _oIni.Sections(0).Keys(x).Value.Length > 0 Then
@@ -657,8 +658,8 @@ Namespace myInvLib
         Dim nWidth As Integer = oView.Width
         ' The view is resized only for the capture and restored below. If SaveAsBitmap throws, the
         ' view keeps the temporary size and the remaining sheets are skipped.
-        oView.Height = x
-        oView.Width = y
+        oView.Height = y
+        oView.Width = x
         ' Each camera change is followed by Apply so that it takes effect before the next step and
         ' before the capture.
         OCamera.Fit()
@@ -818,6 +819,7 @@ Namespace myInvLib
               Next
             End Using
           End If
+          Directory.Delete(cTempPath, True)
         End If
       Catch ex As Exception
         _myLog.Log(CLog, ex)
