@@ -91,14 +91,6 @@ Namespace Inventor
 
     Public Class UserParameter
         Inherits Parameter
-
-        ''' <summary>
-        ''' A user parameter is no model parameter: like the COM cast in Inventor, this conversion
-        ''' fails (InvalidCastException).
-        ''' </summary>
-        Public Shared Narrowing Operator CType(p As UserParameter) As ModelParameter
-            Throw New InvalidCastException("Ein UserParameter ist kein ModelParameter.")
-        End Operator
     End Class
 
     Public Class ModelParameter
@@ -160,18 +152,18 @@ Namespace Inventor
             p.Value = Value
             Return p
         End Function
-
-        ''' <summary>
-        ''' The Parameters object is no UserParameters collection: like the COM cast in Inventor, this
-        ''' conversion fails (InvalidCastException).
-        ''' </summary>
-        Public Shared Narrowing Operator CType(p As Parameters) As UserParameters
-            Throw New InvalidCastException("Parameters ist keine UserParameters-Auflistung.")
-        End Operator
     End Class
 
     Public Class ModelParameters
         Inherits XmlCollection(Of ModelParameter)
+
+        ''' <summary>New parameter; Value in internal units, UnitsSpecifier a unit text or a UnitsTypeEnum.</summary>
+        Public Function AddByValue(Value As Object, UnitsSpecifier As Object, Optional Name As String = Nothing) As ModelParameter
+            Dim p = AddNew(If(Name, "d" & Count))
+            p.Units = ModelUnits.UnitText(UnitsSpecifier, Node)
+            p.Value = Value
+            Return p
+        End Function
     End Class
 
     ''' <summary>Unit texts and conversion between internal units (cm, rad) and a parameter's units.</summary>

@@ -379,21 +379,21 @@ Namespace myInvLib
         ''' <returns>double as value guess result in mm for assemblies / result in inch for parts</returns>
         Public Function SetModelParameter(ByVal cName As String, ByVal nWert As Double, ByVal cEh As String) As Double
             Dim oRet As ModelParameter
-            Dim oParas As UserParameters = Nothing
+            Dim oParas As ModelParameters = Nothing
             If (_oInvDocEdt.DocumentType = DocumentTypeEnum.kPartDocumentObject) Then
                 Dim odoc = CType(_oInvDocEdt, Inventor.PartDocument)
-                oParas = odoc.ComponentDefinition.Parameters
+                oParas = odoc.ComponentDefinition.Parameters.ModelParameters
             End If
 
             If (_oInvDocEdt.DocumentType = DocumentTypeEnum.kAssemblyDocumentObject) Then
                 Dim odoc = CType(_oInvDocEdt, Inventor.AssemblyDocument)
-                oParas = odoc.ComponentDefinition.Parameters
+                oParas = odoc.ComponentDefinition.Parameters.ModelParameters
             End If
 
             Try
                 oRet = oParas.Item(cName)
             Catch
-                oRet = oParas.AddByValue(cName, Eh_2_Cm(nWert, cEh), MachNormalEnum(cEh))
+                oRet = oParas.AddByValue(Eh_2_Cm(nWert, cEh), MachNormalEnum(cEh), cName)
             End Try
             oRet.Value = Eh_2_Cm(nWert, cEh)
             oRet.Units = cEh
