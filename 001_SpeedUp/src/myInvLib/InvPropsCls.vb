@@ -243,6 +243,7 @@ Public Class InvPropsCls
             End If
         Catch ex As Exception
             Debug.Print("SetProperty 2" & ex.Message)
+            Throw
         End Try
     End Sub
     Private Sub SetProperty(ByVal lName As InvSumEnum, ByVal cValue As String)
@@ -261,6 +262,7 @@ Public Class InvPropsCls
             End If
         Catch ex As Exception
             Debug.Print("SetProperty 3" & ex.Message)
+            Throw
         End Try
     End Sub
     Private Sub SetProperty(ByVal lName As DocSumEnum, ByVal cValue As String)
@@ -653,6 +655,7 @@ Public Class InvPropsCls
                 EineDateiNachExcel(oInvDoc)
             End If
         Catch ex As Exception
+            MessageBox.Show("Stess beim Export der iProps nach Excel" & ex.Message)
         End Try
     End Sub
     ''' <summary>Doc nach Excel schicken</summary>
