@@ -693,8 +693,8 @@ Namespace myInvLib
                     Case Inventor.DrawingSheetSizeEnum.kA3DrawingSheetSize
                         _myLog.Log(CLog, "Size + kPaperSizeA3")
                         ' The pixel size is the sheet size times 72, rounded by CInt. A width of
-                        ' 42 gives 3024. Sheet sizes not listed in this Select keep the pixel
-                        ' values of the previous sheet, or 0 on the first sheet.
+                        ' 42 gives 3024. Sheet sizes not listed in this Select use the same
+                        ' rule.
                         owidth = CInt(oSheet.Width * 72)
                         oheight = CInt(oSheet.Height * 72)
 
@@ -710,6 +710,10 @@ Namespace myInvLib
                         _myLog.Log(CLog, "Size + kPaperSizeA0")
                         owidth = CInt(oSheet.Width * 72)
                         oheight = CInt(oSheet.Height * 72)
+                    Case Else
+                        _myLog.Log(CLog, "Size + " & oSheet.Size.ToString)
+                        owidth = CInt(oSheet.Width * 72)
+                        oheight = CInt(oSheet.Height * 72)
                 End Select
                 _myLog.Log(CLog, "Size in x Pixel " & owidth.ToString)
                 _myLog.Log(CLog, "        y Pixel " & oheight.ToString)
@@ -721,12 +725,12 @@ Namespace myInvLib
                 oV = oView.Camera
                 oVwHeight = oView.Height
                 oVwWidth = oView.Width
-                ' The view receives owidth as its height and oheight as its width, and the bitmap
+                ' The view receives owidth as its width and oheight as its height, and the bitmap
                 ' is then saved at owidth by oheight. The view size taken in the two lines above
                 ' is written back after the save, so the window returns to its old size for the
                 ' next sheet.
-                oView.Height = owidth
-                oView.Width = oheight
+                oView.Height = oheight
+                oView.Width = owidth
                 oV.Fit()
                 oV.Apply()
                 oV.SetExtents(oSheet.Width, oSheet.Height)
@@ -782,9 +786,9 @@ Namespace myInvLib
         End Sub
 
         Private Sub PublishXLS(ByVal cModus As String)
-            ' Only a ".csv.zip" target is shortened: "list.csv.zip" becomes "list.csv", which is
+            ' Only a ".csv.zip" or ".xls.zip" target is shortened: "list.csv.zip" becomes "list.csv", which is
             ' the base name for the single lists. Any other target is used unchanged.
-            Dim cZielZip As String = _cZielFile.Replace(".csv.zip", ".csv")
+            Dim cZielZip As String = _cZielFile.Replace(".csv.zip", ".csv").Replace(".xls.zip", ".xls")
             Dim bOkFile As Boolean = False
             Try
                 ' hier mit der Stückliste anfangen
@@ -904,6 +908,11 @@ Namespace myInvLib
                                 Next
                             End Using
                         End If
+                        Try
+                            Directory.Delete(cTmpPath, True)
+                        Catch
+
+                        End Try
 
                     End If
 
