@@ -24,7 +24,9 @@ Public Module myInvTools
 
         'Wenn das Infowindow nicht aktiv ist, dann wird kein Handle ausgelesen
 
-        Dim mhWnd As IntPtr = CLng(MyTools.UserValueLoad("WHDL", ""))
+        Dim strHwnd As String = MyTools.UserValueLoad("WHDL", "")
+        If String.IsNullOrEmpty(strHwnd) Then Exit Sub
+        Dim mhWnd As IntPtr = CLng(strHwnd)
 
         strMessage &= vbCr
 
