@@ -93,7 +93,7 @@ Namespace myInvLib
                         strCLSID = "{B6B5DC40-96E3-11d2-B774-0060B0F159EF}"
                 End Select
 
-                Using regKeyCLSID As RegistryKey = Registry.ClassesRoot.OpenSubKey("CLSID").OpenSubKey(strCLSID).OpenSubKey("LocalServer32", True)
+                Using regKeyClsidRoot As RegistryKey = Registry.ClassesRoot.OpenSubKey("CLSID"), regKeyClsidEntry As RegistryKey = regKeyClsidRoot.OpenSubKey(strCLSID), regKeyCLSID As RegistryKey = regKeyClsidEntry.OpenSubKey("LocalServer32", True)
                     Dim strValues = regKeyCLSID.GetValueNames()
                     ' This overwrites the first value under LocalServer32, so the change persists
                     ' for every later COM activation on the machine, not just this call. It has to
@@ -189,7 +189,10 @@ Namespace myInvLib
 
                 ' Only the last key is checked for Nothing. A missing intermediate key throws
                 ' instead, and the Catch turns that into an empty string.
-                Dim regKeyInventor As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Autodesk").OpenSubKey("Inventor").OpenSubKey(strRegVersion)
+                Dim regKeyInventor As RegistryKey
+                Using regKeySoftware As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE"), regKeyAutodesk As RegistryKey = regKeySoftware.OpenSubKey("Autodesk"), regKeyInvRoot As RegistryKey = regKeyAutodesk.OpenSubKey("Inventor")
+                    regKeyInventor = regKeyInvRoot.OpenSubKey(strRegVersion)
+                End Using
                 If regKeyInventor Is Nothing Then
                     Return String.Empty
                 End If
@@ -267,7 +270,7 @@ Namespace myInvLib
                     prot.GetObject(rgelt(0), oDoc)
                     Dim invPart As Inventor.PartDocument = TryCast(oDoc, Inventor.PartDocument)
                     ' A document's Parent is the application that has it open.
-                    lstProdDoc.Add(DirectCast(invPart.Parent, Inventor.Application))
+                    If invPart IsNot Nothing Then lstProdDoc.Add(DirectCast(invPart.Parent, Inventor.Application))
                 End If
                 If lpszDisplayName.ToUpper.IndexOf(".IAM", StringComparison.Ordinal) > 0 Then
                     Dim invAsm As Inventor.AssemblyDocument = Nothing
@@ -275,7 +278,7 @@ Namespace myInvLib
                     prot.GetObject(rgelt(0), oDoc)
                     invAsm = TryCast(oDoc, Inventor.AssemblyDocument)
 
-                    lstProdDoc.Add(DirectCast(invAsm.Parent, Inventor.Application))
+                    If invAsm IsNot Nothing Then lstProdDoc.Add(DirectCast(invAsm.Parent, Inventor.Application))
                 End If
                 If lpszDisplayName.ToUpper.IndexOf(".IDW", StringComparison.Ordinal) > 0 Then
                     Dim invDraw As Inventor.DrawingDocument = Nothing
@@ -283,7 +286,7 @@ Namespace myInvLib
                     prot.GetObject(rgelt(0), oDoc)
                     invDraw = TryCast(oDoc, Inventor.DrawingDocument)
 
-                    lstProdDoc.Add(DirectCast(invDraw.Parent, Inventor.Application))
+                    If invDraw IsNot Nothing Then lstProdDoc.Add(DirectCast(invDraw.Parent, Inventor.Application))
                 End If
                 ' Guid.ToString gives the CLSID without braces in lower case, so it is upper-cased
                 ' to compare against the upper-cased display name.
