@@ -229,9 +229,11 @@ Namespace myLib
 			Dim lgContext As New Gurock.SmartInspect.InspectorViewerContext
 			'
 			If myColor.IsEmpty = True Then
-				' The session takes this object's color only when no color is passed. The old
-				' session color is restored after a non-empty block is written.
+				' The session takes this object's color when no color is passed, else the passed
+				' color. The old session color is restored when WriteLog ends.
 				lgSession.Color = _myColor
+			Else
+				lgSession.Color = myColor
 			End If
 			'
 			' soll an eine Logdatei
@@ -269,11 +271,13 @@ Namespace myLib
 						End Try
 					Next rbLog
 					lgSession.LogCustomContext(_myLogName, _lgTyp, lgContext)
-					lgSession.Color = lgColor
 				Finally
 					' The context is disposed even when LogCustomContext fails.
+					lgSession.Color = lgColor
 					lgContext.Dispose()
 				End Try
+			Else
+				lgSession.Color = lgColor
 			End If
 
 		End Sub
