@@ -28,8 +28,9 @@ Public Module ErrorCommon
 
                 ' The dialog is modal, so the calling thread waits until it closes.
                 Dim itn As DialogResult = exceptionInfoFrm.ShowDialog()
+                exceptionInfoFrm.Dispose()
             If itn = DialogResult.OK Then
-                If GfQuitAfterException Then Application.Exit() Else blnQuitAfterException = False
+                If GfQuitAfterException Then Application.Exit() : blnQuitAfterException = True Else blnQuitAfterException = False
             ElseIf itn = DialogResult.Ignore Then
                 ' Break runs only when a debugger is attached.
                 If Debugger.IsAttached Then If Debugger.Launch Then Debugger.Break()
