@@ -318,7 +318,7 @@ Public Module MyTools
             End If
             xmlDoc = New Xml.XmlDocument
             ' A missing file throws here, and the grid stays unchanged.
-            Dim fs As New System.IO.FileStream(cConfPath & "" & cName & ".xml", IO.FileMode.Open, IO.FileAccess.Read)
+            Using fs As New System.IO.FileStream(cConfPath & "" & cName & ".xml", IO.FileMode.Open, IO.FileAccess.Read)
             xmlDoc.Load(fs)
             myNodeList = xmlDoc.GetElementsByTagName("column")
             For nRow = 0 To myNodeList.Count - 1
@@ -337,7 +337,7 @@ Public Module MyTools
                 dgv.Columns.Item(cName0).DisplayIndex = nDisplIndex
                 dgv.Columns.Item(cName0).Visible = bVisible
             Next
-            fs.Close()
+            End Using
         Catch
         End Try
     End Sub
