@@ -11,10 +11,14 @@ Public Class LibTests
         Assert.False(oCfg.Inv.PdfMode)
 
         oCfg.Inv.PdfMode = True
+        ' The shipped configuration has no JOB_BASIS table: the first setting makes it.
+        oCfg.Job.Inv_ExportRoot = "D:\Export"
         oCfg.save()
 
         Assert.True(File.Exists(cFile & ".001"))
-        Assert.True(New myCfgCls(eDeploy.RunNormal).Inv.PdfMode)
+        Dim oNeu As New myCfgCls(eDeploy.RunNormal)
+        Assert.True(oNeu.Inv.PdfMode)
+        Assert.Equal("D:\Export", oNeu.Job.Inv_ExportRoot)
     End Sub
 
     <Fact>

@@ -79,6 +79,8 @@ Namespace myLib
                 For I As Long = 0 To _cHelp.Count - 1
                     _cHelp(I) = "-"
                 Next
+                _aWerte = New ArrayList
+                _aWerte.Add(_cHelp)
             End If
 
         End Sub
@@ -92,6 +94,7 @@ Namespace myLib
             ' current value.
             _aWerte(0) = _cHelp
 
+            _Parent.Cfg_Table_Create(Name.Basis, _cHelp.Count)
             _Parent.WriteXmlArray(Name.Basis, _aWerte)
         End Sub
         Public Property _Parent As myCfgCls
@@ -299,6 +302,8 @@ Namespace myLib
                 For I As Long = 0 To _cHelp.Count - 1
                     _cHelp(I) = "-"
                 Next
+                _aWerte = New ArrayList
+                _aWerte.Add(_cHelp)
             End If
 
         End Sub
@@ -309,6 +314,7 @@ Namespace myLib
             _Parent.Dirty = True
             _aWerte(0) = _cHelp
 
+            _Parent.Cfg_Table_Create(Name.Basis, _cHelp.Count)
             _Parent.WriteXmlArray(Name.Basis, _aWerte)
         End Sub
         Public Property _Parent As myCfgCls
@@ -543,6 +549,8 @@ Namespace myLib
                 For I As Long = 0 To _cHelp.Count - 1
                     _cHelp(I) = "-"
                 Next
+                _aWerte = New ArrayList
+                _aWerte.Add(_cHelp)
             End If
 
         End Sub
@@ -553,6 +561,7 @@ Namespace myLib
             _Parent.Dirty = True
             _aWerte(0) = _cHelp
 
+            _Parent.Cfg_Table_Create(Name.Basis, _cHelp.Count)
             _Parent.WriteXmlArray(Name.Basis, _aWerte)
         End Sub
         ''' <summary>
@@ -1187,6 +1196,8 @@ Namespace myLib
                 For I As Long = 0 To _cHelp.Count - 1
                     _cHelp(I) = "-"
                 Next
+                _aWerte = New ArrayList
+                _aWerte.Add(_cHelp)
             End If
 
         End Sub
@@ -1198,6 +1209,7 @@ Namespace myLib
         Private Sub SaveToParent()
             _Parent.Dirty = True
             _aWerte(0) = _cHelp
+            _Parent.Cfg_Table_Create(Name.Basis, _cHelp.Count)
             _Parent.WriteXmlArray(Name.Basis, _aWerte)
         End Sub
 
