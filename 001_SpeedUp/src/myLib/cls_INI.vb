@@ -134,7 +134,7 @@ Public Class cls_INI
                 Else
                     ' Names match case-insensitively, so "Main" finds "[MAIN]". A Nothing name
                     ' matches only a section whose Name is Nothing.
-                    If sect.Name.ToLower = cSectionName.ToLower Then Return sect
+                    If cSectionName IsNot Nothing AndAlso sect.Name.ToLower = cSectionName.ToLower Then Return sect
                 End If
             Next
             ' No match throws sectionNotFoundException rather than returning Nothing. SetValue
