@@ -111,6 +111,8 @@ Namespace myLib
                     ' Val("-") is 0, so the placeholder reads as False in every Val-based getter.
                     _cHelp(index) = "-"
                 Next
+                _aWerte = New ArrayList
+                _aWerte.Add(_cHelp)
             End If
         End Sub
 
@@ -121,6 +123,7 @@ Namespace myLib
         Private Sub SaveToParent()
             _Parent.Dirty = True
             _aWerte.Item(0) = _cHelp
+            _Parent.Cfg_Table_Create(Name.Basis, _cHelp.Count)
             _Parent.WriteXmlArray(Name.Basis, _aWerte)
         End Sub
 
@@ -649,6 +652,8 @@ Namespace myLib
                 For index As Integer = 0 To _cHelp.Count - 1
                     _cHelp(index) = "-"
                 Next
+                _aWerte = New ArrayList
+                _aWerte.Add(_cHelp)
             End If
 
         End Sub
@@ -660,6 +665,7 @@ Namespace myLib
         Private Sub SaveToParent()
             _Parent.Dirty = True
             _aWerte.Item(0) = _cHelp
+            _Parent.Cfg_Table_Create(Name.Basis, _cHelp.Count)
             _Parent.WriteXmlArray(Name.Basis, _aWerte)
 
         End Sub
