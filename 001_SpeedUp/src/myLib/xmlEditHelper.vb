@@ -26,8 +26,11 @@ Public Class xmlEditHelper
         _cPath = cFormConfigFullFileName
         ' The reader is closed right after loading so that SaveXml can overwrite the same path.
         _xmlFile = XmlReader.Create(_cPath, New XmlReaderSettings())
-        _datSet.ReadXml(_xmlFile)
-        _xmlFile.Close()
+        Try
+            _datSet.ReadXml(_xmlFile)
+        Finally
+            _xmlFile.Close()
+        End Try
     End Sub
 
     Public Sub New(cFormConfigFullFileName As String)
