@@ -269,7 +269,7 @@ Partial Public Class frm_Basis
 
     Private Sub bt_DllName_Click(sender As Object, e As EventArgs) Handles bt_DllName.Click
         Dim openFileDialog1 As New OpenFileDialog
-        openFileDialog1.Filter = "Formular DLL (*.DLL)|*.DLL| All Files(*.*)|"
+        openFileDialog1.Filter = "Formular DLL (*.DLL)|*.DLL| All Files(*.*)|*.*"
         ' FilterIndex is 1-based, so 1 selects the DLL filter.
         openFileDialog1.FilterIndex = 1
         If (openFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK) Then
@@ -296,8 +296,8 @@ Partial Public Class frm_Basis
 
     Private Function CallDll() As Object
         Dim ergebnis As Object = ""
-        ' Every exception is swallowed, so callers get "" both for a missing DLL and for a failed
-        ' call. Otherwise the result is ShowFrmStatus.
+        ' Exceptions are passed on to the caller; a missing DLL returns "". Otherwise the result
+        ' is ShowFrmStatus.
         Try
             ' An empty FrmDLLName also fails File.Exists and ends here.
             If Not System.IO.File.Exists(_myCfg.Inv.FrmDLLName) Then
@@ -312,7 +312,7 @@ Partial Public Class frm_Basis
             ergebnis = FrmDll.ShowFrmStatus
             MsgBox("Rückgabe : " & FrmDll.ShowFrmStatus)
         Catch ex As Exception
-
+            Throw
         End Try
         Return ergebnis
     End Function
@@ -389,15 +389,17 @@ Partial Public Class frm_Basis
 
             Case "cpuID" ' Prozessor-ID
                 Dim ergebnis As String = String.Empty
-                Dim mcpu As New ManagementClass("Win32_Processor")
-                Dim mCol As ManagementObjectCollection = mcpu.GetInstances()
-                ' Only the first non-empty ProcessorId is kept. A Nothing value makes ToString
-                ' throw.
-                For Each objMOS As ManagementObject In mCol
-                    If ergebnis = String.Empty Then
-                        ergebnis = objMOS.Properties("ProcessorId").Value.ToString
-                    End If
-                Next
+                Using mcpu As New ManagementClass("Win32_Processor")
+                    Using mCol As ManagementObjectCollection = mcpu.GetInstances()
+                        ' Only the first non-empty ProcessorId is kept. A Nothing value makes ToString
+                        ' throw.
+                        For Each objMOS As ManagementObject In mCol
+                            If ergebnis = String.Empty Then
+                                ergebnis = objMOS.Properties("ProcessorId").Value.ToString
+                            End If
+                        Next
+                    End Using
+                End Using
                 myVal = ergebnis
             Case "unique" ' Datum/Zeit als Volumeserial -Nr.
                 ' Builds a compact time stamp: year minus 1980, month, hour, minute and second in
