@@ -138,18 +138,22 @@ Partial Public Class frm_Basis
 
             ' xml write back
             Dim myIPartStandardDBsSerializer As XmlSerializer = New XmlSerializer(GetType(DataSet))
-            ' Deleting first means OpenOrCreate always starts an empty file, so no bytes of a
-            ' longer old file are left behind the new XML.
-            If File.Exists(_myCfg.Bib.BibliotheksPfad) Then
-                File.Delete(_myCfg.Bib.BibliotheksPfad)
-            End If
-
-            Dim myIPartStandardDBsFile As FileStream = New FileStream(_myCfg.Bib.BibliotheksPfad,
-                                    FileMode.OpenOrCreate)
+            ' The new XML is written to a separate file first. The old file is deleted only
+            ' after that file is complete, and is then replaced by it.
+            Dim strTmpPfad As String = _myCfg.Bib.BibliotheksPfad & ".tmp"
+            Dim myIPartStandardDBsFile As FileStream = New FileStream(strTmpPfad,
+                                    FileMode.Create)
 
             If myIPartStandardDBsFile.CanWrite() Then
-                myIPartStandardDBsSerializer.Serialize(myIPartStandardDBsFile, _myEditDataSet)
-                myIPartStandardDBsFile.Close()
+                Try
+                    myIPartStandardDBsSerializer.Serialize(myIPartStandardDBsFile, _myEditDataSet)
+                Finally
+                    myIPartStandardDBsFile.Close()
+                End Try
+                If File.Exists(_myCfg.Bib.BibliotheksPfad) Then
+                    File.Delete(_myCfg.Bib.BibliotheksPfad)
+                End If
+                File.Move(strTmpPfad, _myCfg.Bib.BibliotheksPfad)
                 MessageBox.Show("Daten aus Excel übernommen und gespeichert !", "Excel Import ...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 ' Import is disabled and the workbook closed only after a successful save. On a
                 ' read-only file the sheet stays open and the import can be repeated.
@@ -194,11 +198,12 @@ Partial Public Class frm_Basis
         End If
 
         ToolStripStatusLabel1.Text = "Inventor wird gestartet ...."
-        ' Attaches to a running Inventor. If none is running, the exception is ignored and a
+        ' Attaches to a running Inventor. If none is running, the field is cleared and a
         ' hidden instance is started below.
         Try
             _oApp = CType(System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application"), Inventor.Application)
         Catch ex As Exception
+            _oApp = Nothing
         End Try
 
         If _oApp Is Nothing Then
