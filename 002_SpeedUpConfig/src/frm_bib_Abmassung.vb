@@ -21,6 +21,7 @@ Partial Public Class frm_Basis
         ' Suppresses Inventor prompts while files are opened in bulk. It is set back to False
         ' after the loop.
         _oApp.SilentOperation = True
+        Try
 
         For Each oPart In _cAllPartFiles
 
@@ -43,6 +44,7 @@ Partial Public Class frm_Basis
                 Continue For
             End Try
 
+            Try
             oDocPart = oDoc
 
             ' This public field keeps the name of the last file opened, even after the loop ends.
@@ -149,10 +151,9 @@ Partial Public Class frm_Basis
                     cUhr = "12:00:00"
                 End Try
 
-                ' Both the short date and the short time must differ before the row is refreshed.
+                ' The row is refreshed when the short date or the short time differs.
                 ' The comparison is at minute resolution and depends on the current culture.
-                If dSavedDate.ToShortDateString <> cDatum Then
-                    If dSavedDate.ToShortTimeString <> cUhr Then
+                If dSavedDate.ToShortDateString <> cDatum OrElse dSavedDate.ToShortTimeString <> cUhr Then
                         aFoundDataRows(0)("ART") = "IPT"
                         aFoundDataRows(0)("IMG1") = ImageToByteArray(GetThumb(oDocPart.FullFileName))
                         aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(6))
@@ -213,18 +214,21 @@ Partial Public Class frm_Basis
 
                         End If
 
-                    End If
                 End If
 
             End If
 
+            Finally
             ' In the Inventor API, True means skip saving, so the library files are never written
             ' back.
             oDoc.Close(True)
+            End Try
 
         Next oPart
 
+        Finally
         _oApp.SilentOperation = False
+        End Try
 
     End Sub
 
@@ -251,9 +255,10 @@ Partial Public Class frm_Basis
     Private Function GetThumb(cDatei As String) As System.Drawing.Image
 
         Try
-            Dim MyFile = Microsoft.WindowsAPICodePack.Shell.ShellFile.FromFilePath(cDatei)
-            Dim image = MyFile.Thumbnail
-            Return image.ExtraLargeBitmap
+            Using MyFile = Microsoft.WindowsAPICodePack.Shell.ShellFile.FromFilePath(cDatei)
+                Dim image = MyFile.Thumbnail
+                Return image.ExtraLargeBitmap
+            End Using
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show("GetThumb Error : " & ex.Message)
             System.Windows.Forms.MessageBox.Show("GetThumb Error : " & ex.StackTrace)
@@ -426,8 +431,8 @@ Partial Public Class frm_Basis
                 cb_StampRow.Items.Add(aDtRow(0)(myPdfLib.Pdf.Satzname).ToString)
             Next
 
-            ' With no PDF_PRT_ tables the combo stays empty, and setting index 0 throws.
-            cb_StampRow.SelectedIndex = 0
+            ' With no PDF_PRT_ tables the combo stays empty, and no index is selected.
+            If cb_StampRow.Items.Count > 0 Then cb_StampRow.SelectedIndex = 0
             cb_StampRow.Enabled = True
 
         End If

@@ -11,6 +11,7 @@ Namespace Microsoft.WindowsAPICodePack.Shell
     ''' A file known to the shell.
     ''' </summary>
     Public Class ShellFile
+        Implements IDisposable
 
         Private Sub New(cPath As String)
             Path = cPath
@@ -29,6 +30,10 @@ Namespace Microsoft.WindowsAPICodePack.Shell
         End Function
 
         Public ReadOnly Property Thumbnail As New ShellThumbnail()
+
+        ''' <summary>Nothing to release: no shell object is held here.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
 
     End Class
 
