@@ -196,6 +196,7 @@ Friend Class myButtons : Inherits myButton
                 }
 
             aBox.ShowDialog()
+            aBox.Dispose()
             aBox = Nothing
 
         End Using
@@ -401,6 +402,7 @@ Friend Class myButtons : Inherits myButton
             If IO.File.Exists(ToFileNameIdwTill) Then
                 MessageBox.Show("Kopie liegt schon vor !", "Speedup ...", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Process.Start("explorer.exe", "/select," & ToFileNameIdwTill)
+                IO.File.Delete(ToFileName)
                 myInvTools.SendToInfoWnd("Kopie liegt schon vor ! Abgebrochen !!!")
                 _oApp.SilentOperation = False
                 Exit Sub
@@ -428,6 +430,8 @@ Friend Class myButtons : Inherits myButton
                 Status = EditPropsFrm(myCfg, oinvDoc)
                 oinvDoc.Save()
                 oinvDoc.Close(False)
+            Else
+                oinvDoc.Close(True)
             End If
 
             ' Any status other than "OK" from the form, including a missing DLL, removes both
@@ -525,7 +529,7 @@ Friend Class myButtons : Inherits myButton
     Private Sub myInvEval_GetVariable(myName As String, ByRef myVal As Object) _
         Handles _myInvEval.GetVariable
         Dim myDropForm As frm_SelectBibo = Speedupsrv.IpartsDropFormular
-        mod_Tools.GetiPartsVars(_oApp, _myCfg, myDropForm, myName, myVal)
+        mod_Tools.GetiPartsVars(_oApp, Speedupsrv.Cfg, myDropForm, myName, myVal)
     End Sub
     Private Sub SetFileReadOnly(fileName As String, setReadOnly As Boolean)
         ' Create a new FileInfo object.
