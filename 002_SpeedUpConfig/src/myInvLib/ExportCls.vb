@@ -363,8 +363,8 @@ Partial Public Class ExportCls
             iHeightAlt = oView.Height
             iWidthAlt = oView.Width
 
-            oView.Height = iWidth
-            oView.Width = iHeight
+            oView.Height = iHeight
+            oView.Width = iWidth
 
 
             ' Fit first, then SetExtents to the sheet size so the whole sheet fills the image;
@@ -502,6 +502,10 @@ Partial Public Class ExportCls
 
                     End Using
                 End If
+                Try
+                    System.IO.Directory.Delete(cTempDir, True)
+                Catch
+                End Try
             End If
 
         Catch myErr As Exception
