@@ -203,7 +203,7 @@ Public Class InventorExe
             End If
 
             If filename.ToUpper.IndexOf(".IPN", StringComparison.Ordinal) > 0 Then
-                Dim pdoc As Inventor.DrawingDocument = Nothing
+                Dim pdoc As Inventor.PresentationDocument = Nothing
                 pprot.GetObject(rgelt(0), pdoc)
                 inventorInstances.Add(DirectCast(pdoc.Parent, Inventor.Application))
             End If
@@ -239,13 +239,17 @@ Public Class InventorExe
 
     Private Shared Sub ClearCadApplication(cJob As String, cExe As String, ByRef myLog As myLib.ClsLog)
         Try
-            ' A single Try covers the whole loop, so if one Kill fails (access denied, already
-            ' exited) the remaining processes of that name are left running and nothing is logged.
+            ' Each Kill has its own Try, so if one fails (access denied, already exited) it is
+            ' logged and the remaining processes of that name are still killed.
             Dim pList() As Process = Process.GetProcessesByName(cExe)
             Dim myProcess As Process
             For Each myProcess In pList
-                myProcess.Kill()
-                myLog.Log(cJob, "Kill : " & cExe, myProcess.ProcessName)
+                Try
+                    myProcess.Kill()
+                    myLog.Log(cJob, "Kill : " & cExe, myProcess.ProcessName)
+                Catch ex As Exception
+                    myLog.Log(cJob, "Kill failed : " & cExe, ex.Message)
+                End Try
             Next
         Catch
         End Try
