@@ -297,7 +297,6 @@ Public Class ParaCls
                 Dim oEdDef As AssemblyComponentDefinition = oEdDoc.ComponentDefinition
                 Try
                     oPara = oEdDef.Parameters.UserParameters.Item(cParaName)
-                    Dim nWertZurück As Double = Cm_2_Eh(CDbl(oPara.Value), oPara.Units)
                     cParaEinh = oPara.Units
                     cParaWert = oPara.Expression
                 Catch ex As System.Exception
@@ -778,21 +777,21 @@ Public Class ParaCls
         ' in Parameter_name wird der Name abgelegt, wonach gesucht wird !
         Dim oPara As Inventor.ModelParameter ' in werte_2 wird der  Wert übergeben, der Parameter_name_2 getauscht wurde
         ' in einh_2 wird die Einheit zurück gegeben
-        Dim oMDef As Inventor.UserParameters = Nothing
+        Dim oMDef As Inventor.ModelParameters = Nothing
         If _oInvDocEdt.DocumentType = DocumentTypeEnum.kPartDocumentObject Then
             Dim oPartDoc As PartDocument = CType(_oInvDocEdt, PartDocument)
 
-            oMDef = CType(oPartDoc.ComponentDefinition.Parameters, Inventor.UserParameters)
+            oMDef = oPartDoc.ComponentDefinition.Parameters.ModelParameters
 
         End If
         If _oInvDocEdt.DocumentType = DocumentTypeEnum.kAssemblyDocumentObject Then
             Dim oAsDoc As AssemblyDocument = CType(_oInvDocEdt, AssemblyDocument)
-            oMDef = CType(oAsDoc.ComponentDefinition.Parameters, Inventor.UserParameters)
+            oMDef = oAsDoc.ComponentDefinition.Parameters.ModelParameters
         End If
         Try
             oPara = CType(oMDef.Item(cName), Inventor.ModelParameter)
         Catch
-            oPara = CType(oMDef.AddByValue(cName, Eh_2_Cm(nWert, cEh), MachNormalEnum(cEh)), Inventor.ModelParameter)
+            oPara = CType(oMDef.AddByValue(Eh_2_Cm(nWert, cEh), MachNormalEnum(cEh), cName), Inventor.ModelParameter)
 
         End Try
         oPara.Value = Eh_2_Cm(nWert, cEh)
