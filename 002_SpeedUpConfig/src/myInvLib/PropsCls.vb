@@ -457,10 +457,10 @@ Public Class PropsCls
         _oPrpLst = New List(Of ClsPropertySet)
         Dim oSumProps As PropertySet = _oInvDoc.PropertySets.Item(GetCLSID(PropertyArt.InvSum))
         Dim oTitle As Inventor.Property = oSumProps.Item("Title")
-        _oPrpLst.Add(New ClsPropertySet("SUM", oTitle.Name, CStr(oTitle.Value)))
+        _oPrpLst.Add(New ClsPropertySet("SUM", oTitle.Name, If(CStr(oTitle.Expression).StartsWith("="), CStr(oTitle.Expression), CStr(oTitle.Value))))
         Dim oUserProps As PropertySet = _oInvDoc.PropertySets.Item(GetCLSID(PropertyArt.Custom))
         For Each oProp As Inventor.Property In oUserProps
-            _oPrpLst.Add(New ClsPropertySet("USER", oProp.Name, CStr(oProp.Value)))
+            _oPrpLst.Add(New ClsPropertySet("USER", oProp.Name, If(CStr(oProp.Expression).StartsWith("="), CStr(oProp.Expression), CStr(oProp.Value))))
         Next
     End Sub
 
@@ -566,12 +566,16 @@ Public Class PropsCls
                 ' Purge runs only when the table exists, and then only when it lists "AUTO" or the
                 ' call is manual. Without the table nothing is deleted, even on a manual call.
                 If myList.Contains("AUTO") Or lManuel Then
+                    Dim cDelLst As New List(Of String)
                     For Each oProp As Inventor.Property In _oInvDoc.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}")
                         ' The list is a keep list: every custom property whose display name is not
                         ' in it is removed. Failed deletions are swallowed by DelProperty.
                         If Not myList.Contains(oProp.DisplayName) Then
-                            DelProperty(oProp.DisplayName)
+                            cDelLst.Add(oProp.DisplayName)
                         End If
+                    Next
+                    For Each cDelName As String In cDelLst
+                        DelProperty(cDelName)
                     Next
                 End If
             End If
@@ -728,7 +732,8 @@ Public Class PropsCls
             If doc.Type = Inventor.ObjectTypeEnum.kDrawingDocumentObject Then
                 EineDateiNachExcel(doc)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Fehler ...", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
