@@ -102,7 +102,9 @@ Namespace myPdfLib
 				_aFltComp = DirectCast(frm.cb_Flt_Compa.Tag, String())
 				_cFltVal = frm.tb_Flt_Props.Text
 
-				If IsVarInStamp(_cStampZeil, "VALUE") Then
+				If IsVarInStamp(_cStampZeil, "VALUE") Or
+				   IsVarInStamp(_cStampKopf, "VALUE") Or
+				   IsVarInSetup("VALUE") Then
 					Dim frm_VAR As New frm_Select_Vars(_myCfg)
 					frm_VAR.tb_Value01.Enabled = IsVarInStamp(_cStampZeil, "VALUE01") Or IsVarInStamp(_cStampKopf, "VALUE01") Or IsVarInSetup("VALUE01")
 					frm_VAR.tb_Value02.Enabled = IsVarInStamp(_cStampZeil, "VALUE02") Or IsVarInStamp(_cStampKopf, "VALUE02") Or IsVarInSetup("VALUE02")
@@ -453,7 +455,7 @@ Namespace myPdfLib
 							For Each row As Object In Rows
 								For Each oRow As Object In _myBomDb.Rows
 									If row(EBomDb.FileName) = oRow(EBomDb.FileName) Then
-										If oRow(EBomDb.HasIdw) > 0 Then
+										If oRow(EBomDb.HasIdw) = True Then
 											oRow(EBomDb.Auswahl) = True
 										End If
 									End If
@@ -791,8 +793,8 @@ Namespace myPdfLib
 					' The cached export PDF is left unstamped and only a temporary copy is
 					' stamped. This keeps the staleness check above valid and lets the same PDF be
 					' stamped again with other values.
-					Dim cPdfTemp As String = IO.Path.GetTempFileName
-					cPdfTemp = cPdfTemp.ToUpper.Replace(".TMP", ".PDF")
+					Dim cPdfTempBase As String = IO.Path.GetTempFileName
+					Dim cPdfTemp As String = cPdfTempBase.ToUpper.Replace(".TMP", ".PDF")
 					' File.Copy is called without overwrite, so the upper-cased ".PDF" name must
 					' not exist yet.
 					File.Copy(cPdfPath, cPdfTemp)
@@ -810,6 +812,7 @@ Namespace myPdfLib
 					End If
 					Try
 						File.Delete(cPdfTemp)
+						File.Delete(cPdfTempBase)
 					Catch ex As Exception
 						ErrorCommon.Checkerror(ex, 0)
 					End Try
@@ -828,7 +831,7 @@ Namespace myPdfLib
 		Private Function CheckForIdws(ByVal cFileName As String) As Boolean
 			' Windows paths ignore case, so upper-casing is harmless. "C:\P\A.ipt" is checked as
 			' "C:\P\A.IDW".
-			Dim cIdwPath As String = cFileName.ToUpper.Replace(".IPT", ".IDW")
+			Dim cIdwPath As String = Path.ChangeExtension(cFileName, ".idw").ToUpper
 			cIdwPath = cIdwPath.ToUpper.Replace(".IAM", ".IDW")
 			If Not File.Exists(cIdwPath) Then
 				cIdwPath = SearchIdw(_oApp.FileLocations.Workspace, Path.GetFileName(cIdwPath))
@@ -1045,7 +1048,7 @@ Namespace myPdfLib
 			Next
 
 			Dim Rows As DataRow()
-			Rows = dat.Select("InvFileName Like '" & oDoc.FullFileName & "'")
+			Rows = dat.Select("InvFileName = '" & oDoc.FullFileName.Replace("'", "''") & "'")
 
 			' Only the first row for a file is kept. Later occurrences elsewhere in the structure
 			' are dropped together with their item number and quantity.
@@ -1274,8 +1277,10 @@ Namespace myPdfLib
 					Catch ex As Exception
 						myLog.Log("Interpreter", "Error", ex.Message)
 						myLog.Log("Interpreter", "Error", ex.StackTrace)
-						myLog.Log("Interpreter", "Error", ex.InnerException.Message)
-						myLog.Log("Interpreter", "Error", ex.InnerException.StackTrace)
+						If ex.InnerException IsNot Nothing Then
+							myLog.Log("Interpreter", "Error", ex.InnerException.Message)
+							myLog.Log("Interpreter", "Error", ex.InnerException.StackTrace)
+						End If
 						ErrorCommon.Checkerror(ex, 0)
 					End Try
 
@@ -1364,10 +1369,10 @@ Namespace myPdfLib
 					cCommand = "SETTRANSPARENCY (" & nParaF1.ToString & " ) "
 				Case "SETFILLCOLOR"
 					myPdfTool.SetFillColor(nParaF1, nParaF2, nParaF3)
-					cCommand = "SETFILLCOLOR (" & nParaF1.ToString & " , " & nParaF2.ToString & " , " & nParaF2.ToString & " ) "
+					cCommand = "SETFILLCOLOR (" & nParaF1.ToString & " , " & nParaF2.ToString & " , " & nParaF3.ToString & " ) "
 				Case "SETTEXTCOLOR"
 					myPdfTool.SetTextColor(nParaF1, nParaF2, nParaF3)
-					cCommand = "SETTEXTCOLOR (" & nParaF1.ToString & " , " & nParaF2.ToString & " , " & nParaF2.ToString & " ) "
+					cCommand = "SETTEXTCOLOR (" & nParaF1.ToString & " , " & nParaF2.ToString & " , " & nParaF3.ToString & " ) "
 				Case "DRAWBOX"
 					myPdfTool.DrawBox(nX + nParaF1, nY + nParaF2,
 									  nParaF3, nParaF4, nParaF5)
@@ -1673,7 +1678,7 @@ Namespace myPdfLib
 				myLog.LogFile("CopyDXF", "cDxfFile", cDxfFile)
 				myLog.LogFile("CopyDXF", "cDxfZiel", cZielDatei)
 
-				Dim zip As ZipFile = ZipFile.Read(cZielDatei)
+				Using zip As ZipFile = ZipFile.Read(cZielDatei)
 
 				Dim cSourceFileName As String = IO.Path.GetFileNameWithoutExtension(cDxfFile).ToLower
 				Dim cZielFileName As String = IO.Path.GetFileNameWithoutExtension(cZielDatei).ToLower
@@ -1697,6 +1702,7 @@ Namespace myPdfLib
 				' Saves only the copied target archive. The source zip beside the drawing keeps
 				' its original entry names.
 				zip.Save()
+				End Using
 
 			Catch ex As Exception
 				myInvTools.SendToInfoWnd("DXF Datei kopiert ERROR cDxfFile :   " & cDxfFile)
@@ -1738,7 +1744,7 @@ Namespace myPdfLib
 				myLog.LogFile("CopySTP", "cStpFile", cStpFile)
 				myLog.LogFile("CopySTP", "cSTPZiel", cZielDatei)
 
-				Dim zip As ZipFile = ZipFile.Read(cZielDatei)
+				Using zip As ZipFile = ZipFile.Read(cZielDatei)
 
 				Dim cSourceFileName As String = IO.Path.GetFileNameWithoutExtension(cStpFile).ToLower
 				Dim cZielFileName As String = IO.Path.GetFileNameWithoutExtension(cZielDatei).ToLower
@@ -1756,6 +1762,7 @@ Namespace myPdfLib
 				Next
 
 				zip.Save()
+				End Using
 
 			Catch ex As Exception
 				myInvTools.SendToInfoWnd("STP Datei kopiert ERROR cStpFile :   " & cStpFile)
