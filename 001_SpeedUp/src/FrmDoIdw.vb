@@ -194,6 +194,7 @@ Public Class FrmDoIdw
 
       Try
         cb_StampZeil.Text = akt
+        If cb_StampZeil.SelectedIndex < 0 Then cb_StampZeil.SelectedIndex = 0
       Catch ex As Exception
         cb_StampZeil.SelectedIndex = 0
       End Try
@@ -222,6 +223,7 @@ Public Class FrmDoIdw
 
       Try
         cb_StampKopf.Text = akt
+        If cb_StampKopf.SelectedIndex < 0 Then cb_StampKopf.SelectedIndex = 0
       Catch ex As Exception
         cb_StampKopf.SelectedIndex = 0
 
