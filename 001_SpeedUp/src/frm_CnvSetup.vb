@@ -269,7 +269,7 @@ Public Class frm_CnvSetup
         Dim ofd As New OpenFileDialog
         ofd.Filter = _
           "Vorlage IPT (*.ipt)|*.ipt|" & _
-          "All Files(*.*)|"
+          "All Files(*.*)|*.*"
 
         ' FilterIndex is 1-based, so the template filter is preselected.
         ofd.FilterIndex = 1
@@ -286,7 +286,7 @@ Public Class frm_CnvSetup
         Dim ofd As New OpenFileDialog
         ofd.Filter = _
             "Blech Vorlage IPT (*.ipt)|*.ipt|" & _
-            "All Files(*.*)|"
+            "All Files(*.*)|*.*"
 
         ofd.FilterIndex = 1
         ofd.InitialDirectory = Environment.CurrentDirectory
@@ -300,7 +300,7 @@ Public Class frm_CnvSetup
         Dim ofd As New OpenFileDialog
         ofd.Filter = _
             "Vorlage IAM (*.iam)|*.iam|" & _
-            "All Files(*.*)|"
+            "All Files(*.*)|*.*"
 
         ofd.FilterIndex = 1
         ofd.InitialDirectory = Environment.CurrentDirectory
@@ -314,7 +314,7 @@ Public Class frm_CnvSetup
         Dim ofd As New OpenFileDialog
         ofd.Filter = _
             "Schweiss Vorlage IAM (*.iam)|*.iam|" & _
-            "All Files(*.*)|"
+            "All Files(*.*)|*.*"
 
         ofd.FilterIndex = 1
         ofd.InitialDirectory = Environment.CurrentDirectory
@@ -328,7 +328,7 @@ Public Class frm_CnvSetup
         Dim ofd As New OpenFileDialog
         ofd.Filter = _
             "Vorlage IDW (*.idw)|*.idw|" & _
-            "All Files(*.*)|"
+            "All Files(*.*)|*.*"
 
         ofd.FilterIndex = 1
         ofd.InitialDirectory = Environment.CurrentDirectory
