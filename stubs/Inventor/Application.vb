@@ -243,6 +243,17 @@ Namespace Inventor
 
     ''' <summary>Automation object of the 3D-PDF add-in: Publish writes the PDF named by the option FileOutputLocation.</summary>
     Public Class Pdf3DPublisher
+        ''' <summary>Fills the map with the add-in's export options and their default values.</summary>
+        Public Sub GetExportOptions(Document As Object, Options As NameValueMap)
+            Options.Value("FileOutputLocation") = ""
+            Options.Value("ExportAnnotations") = 1
+            Options.Value("ExportWokFeatures") = 0
+            Options.Value("VisualizationQuality") = 0
+            Options.Value("LimitToEntitiesInDVRs") = True
+            Options.Value("GenerateAndAttachSTEPFile") = False
+            Options.Value("ExportAllProperties") = True
+        End Sub
+
         Public Sub Publish(Document As Object, Options As NameValueMap)
             ExportFile.Write(CType(Document, _Document), CStr(Options.Value("FileOutputLocation")))
         End Sub

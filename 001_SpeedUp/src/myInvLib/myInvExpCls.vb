@@ -536,6 +536,7 @@ Namespace myInvLib
                 If Not File.Exists(_cParaFile) Then
                     Throw New Exception("INI Datei fehlt : " & _cParaFile)
                 End If
+                oPDF3DAddInObj.GetExportOptions(_oInvDoc, oOptions)
                 '    For pdf-3D
                 oOptions("FileOutputLocation") = _cZielFile
                 _oIni.LoadFile(_cParaFile)
