@@ -587,7 +587,7 @@ Class myButtons : Inherits myButton
     Private Sub myInvEval_GetVariable(myName As String, ByRef myVal As Object) Handles _myInvEval.GetVariable
         'Entweder aus iProp-Table des iAssy oder
         Dim myIpartForm = SpeedUp.SpeedUpSrv.IpartsDropFormular
-        mod_Tools.GetiPartsVars(_oApp, _myCfg, myIpartForm, myName, myVal)
+        mod_Tools.GetiPartsVars(_oApp, SpeedUp.SpeedUpSrv.Cfg, myIpartForm, myName, myVal)
     End Sub
 
     Private Sub SetFileReadOnly(ByVal fileName As String, ByVal setReadOnly As Boolean)
