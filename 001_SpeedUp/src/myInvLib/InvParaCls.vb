@@ -774,8 +774,6 @@ Namespace myInvLib
 
                     Try
                         oPara = oCompDoc.Parameters.UserParameters.Item(cParaName)
-                        Dim newaspect As Double = Cm_2_Eh(oPara.Value, oPara.Units)
-
                         cParaEinh = oPara.Units
 
                         cParaWert = oPara.Expression
