@@ -108,14 +108,16 @@ Public Class LibraryTests
             ' Compute row takes the selected member's factory, whatever library row was used last.
             frm.dg_Liste.Rows(1).Selected = True
             frm.Set_ClsVars(frm.dg_Liste.SelectedRows)
+            oIam.PropertySets.Item("{F29F85E0-4FF9-1068-AB91-08002B27B3D9}").Item("Title").Expression = "=<Werkstoff>"
             oAddIn.Run("PartComputeiPartRowCtxCmd")
             Assert.True(frm.DropAktiv)
             Assert.Equal("Buchse.ipt", Path.GetFileName(frm.iPartFullFileName))
-            ' The properties of the document being edited are restored when the drop ends.
+            ' The properties of the document being edited are restored when the drop ends, a formula as formula.
             oIam.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}").Item("Werkstoff").Value = "geändert"
             oAddIn.App.CommandManager.StopActiveCommand()
             Assert.False(frm.DropAktiv)
             Assert.Equal("S235", CustomProperty(oIam, "Werkstoff"))
+            Assert.Equal("=<Werkstoff>", oIam.PropertySets.Item("{F29F85E0-4FF9-1068-AB91-08002B27B3D9}").Item("Title").Expression)
             ' A later plain drop leaves them as they are.
             oIam.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}").Item("Werkstoff").Value = "geändert"
             frm.dg_Liste.ClearSelection()

@@ -420,12 +420,12 @@ Public Class InvPropsCls
         _oPrpLst = New List(Of ClsPropertySet)
         Dim oPrpSet As PropertySet = _oInvDoc.PropertySets.Item(GetCLSID(PropertyArt.InvSum))
         Dim oProp As Inventor.Property = oPrpSet.Item("Title")
-        ' Save captures only Title from the summary set plus every custom property. Restore writes
-        ' back exactly these.
-        _oPrpLst.Add(New ClsPropertySet("SUM", oProp.Name, oProp.Value))
+        ' Save captures only Title from the summary set plus every custom property, a formula as
+        ' its expression ("=..."). Restore writes back exactly these.
+        _oPrpLst.Add(New ClsPropertySet("SUM", oProp.Name, If(oProp.Expression Like "=*", oProp.Expression, oProp.Value)))
         oPrpSet = _oInvDoc.PropertySets.Item(GetCLSID(PropertyArt.Custom))
         For Each oProp In oPrpSet
-            _oPrpLst.Add(New ClsPropertySet("USER", oProp.Name, oProp.Value))
+            _oPrpLst.Add(New ClsPropertySet("USER", oProp.Name, If(oProp.Expression Like "=*", oProp.Expression, oProp.Value)))
         Next
     End Sub
     ''' <summary>Restore all properties of Document</summary>
