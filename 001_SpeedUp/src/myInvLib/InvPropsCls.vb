@@ -522,12 +522,16 @@ Public Class InvPropsCls
                 ' The purge runs only when the do-not-purge list contains "AUTO" or the call is
                 ' manual. Without the config table, nothing is deleted at all.
                 If aDoNotPurgeList.Contains("AUTO") Or lManuel Then
+                    Dim cDelLst As New List(Of String)
                     For Each oProp As Inventor.Property In _oInvDoc.PropertySets.Item("{D5CDD505-2E9C-101B-9397-08002B2CF9AE}")
                         ' Every custom property whose display name is not on the list is deleted.
                         ' An empty list apart from "AUTO" removes all custom properties.
                         If Not aDoNotPurgeList.Contains(oProp.DisplayName) Then
-                            DelProperty(oProp.DisplayName)
+                            cDelLst.Add(oProp.DisplayName)
                         End If
+                    Next
+                    For Each cDelName As String In cDelLst
+                        DelProperty(cDelName)
                     Next
                 End If
             End If
