@@ -281,6 +281,7 @@ Public Class InvPropsCls
             End If
         Catch ex As Exception
             Debug.Print("SetProperty 4" & ex.Message)
+            Throw
         End Try
     End Sub
 
