@@ -160,9 +160,9 @@ Public Class MyPdfCls
             _aFltComp = frmDlg.cb_Flt_Compa.Tag
             _cFltVal = frmDlg.tb_Flt_Props.Text
 
-            ' The variable dialog appears only when the row stamp mentions a VALUE name. Each box
-            ' is enabled only if its variable occurs in a stamp or in a target file name.
-            If IsVarInStamp(_cStampZeil, "VALUE") Then
+            ' The variable dialog appears when a stamp or a target file name mentions a VALUE name.
+            ' Each box is enabled only if its variable occurs in a stamp or in a target file name.
+            If IsVarInStamp(_cStampZeil, "VALUE") Or IsVarInStamp(_cStampKopf, "VALUE") Or IsVarInSetup("VALUE") Then
 
                 Dim myVars As New frm_Select_Vars(_myCfg)
 
