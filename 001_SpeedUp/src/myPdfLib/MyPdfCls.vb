@@ -1033,9 +1033,9 @@ Public Class MyPdfCls
             Else
                 ' Create a Tempfilename ....
 
-                Dim cTempPdfFile As String = IO.Path.GetTempFileName()
+                Dim cTempTmpFile As String = IO.Path.GetTempFileName()
                 ' Replace Extension ... (only the extension: the temp folder's path keeps its case)
-                cTempPdfFile = Path.ChangeExtension(cTempPdfFile, ".PDF")
+                Dim cTempPdfFile As String = Path.ChangeExtension(cTempTmpFile, ".PDF")
 
                 ' Copy File to TEMP ...
                 File.Copy(cPDFFile, cTempPdfFile)
@@ -1068,9 +1068,10 @@ Public Class MyPdfCls
 
                 ' Delete work Temp File ....
                 Try
-                    ' Removes only the stamped copy. A failure here is reported but does not stop
-                    ' the run.
+                    ' Removes the stamped copy and the empty file GetTempFileName made. A failure
+                    ' here is reported but does not stop the run.
                     File.Delete(cTempPdfFile)
+                    File.Delete(cTempTmpFile)
                 Catch ex As Exception
                     ErrorCommon.Checkerror(ex)
                 End Try
