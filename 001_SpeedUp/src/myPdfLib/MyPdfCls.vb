@@ -1090,11 +1090,11 @@ Public Class MyPdfCls
 
     Private Function CheckForIdws(cFileName As String) As Boolean
 
-        ' The whole path is upper-cased so that .ipt and .iam are replaced whatever their case.
-        ' Example: C:\W\Welle.ipt becomes C:\W\WELLE.IDW, which File.Exists still finds because
-        ' Windows paths ignore case.
-        Dim cIdwFile As String = cFileName.ToUpper.Replace(".IPT", ".IDW")
-        cIdwFile = cIdwFile.ToUpper.Replace(".IAM", ".IDW")
+        ' Whatever the model's extension, the drawing of the same name is looked for, so a
+        ' presentation or any other file is not taken for its own drawing. Example:
+        ' C:\W\Welle.ipt gives C:\W\Welle.IDW, which File.Exists finds because Windows paths ignore
+        ' case.
+        Dim cIdwFile As String = Path.ChangeExtension(cFileName, ".IDW")
 
         ' When the drawing is not beside the model, this falls back to a full workspace scan,
         ' which runs again for every such row.
