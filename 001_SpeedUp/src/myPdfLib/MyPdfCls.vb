@@ -1363,7 +1363,7 @@ n_a:
         ' A file already in the table is not added again. A part used in several places therefore
         ' keeps the position and quantity of the first row found. Single quotes in the path are
         ' doubled for the filter syntax.
-        Dim datR = dat.Select("InvFileName Like '" & oDoc.FullFileName.Replace("'", "''") & "'")
+        Dim datR = dat.Select("InvFileName = '" & oDoc.FullFileName.Replace("'", "''") & "'")
         If datR.Count = 0 Then
             dat.Rows.Add(mydr)
         End If
