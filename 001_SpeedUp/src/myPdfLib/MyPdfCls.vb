@@ -1618,8 +1618,10 @@ n_a:
                 Catch ex As Exception
                     myLog.Log("Interpreter", "Error", ex.Message)
                     myLog.Log("Interpreter", "Error", ex.StackTrace)
-                    myLog.Log("Interpreter", "Error", ex.InnerException.Message)
-                    myLog.Log("Interpreter", "Error", ex.InnerException.StackTrace)
+                    If ex.InnerException IsNot Nothing Then
+                        myLog.Log("Interpreter", "Error", ex.InnerException.Message)
+                        myLog.Log("Interpreter", "Error", ex.InnerException.StackTrace)
+                    End If
                     ErrorCommon.Checkerror(ex)
                 End Try
 
