@@ -1724,10 +1724,10 @@ n_a:
                 cCommand = "SETTRANSPARENCY (" & fPar1.ToString & " ) "
             Case "SETFILLCOLOR"
                 myPdfTool.SetFillColor(fPar1, fPar2, fPar3)
-                cCommand = "SETFILLCOLOR (" & fPar1.ToString & " , " & fPar2.ToString & " , " & fPar2.ToString & " ) "
+                cCommand = "SETFILLCOLOR (" & fPar1.ToString & " , " & fPar2.ToString & " , " & fPar3.ToString & " ) "
             Case "SETTEXTCOLOR"
                 myPdfTool.SetTextColor(fPar1, fPar2, fPar3)
-                cCommand = "SETTEXTCOLOR (" & fPar1.ToString & " , " & fPar2.ToString & " , " & fPar2.ToString & " ) "
+                cCommand = "SETTEXTCOLOR (" & fPar1.ToString & " , " & fPar2.ToString & " , " & fPar3.ToString & " ) "
             Case "DRAWBOX"
                 myPdfTool.DrawBox(fX + fPar1, fY + fPar2, fPar3, fPar4, CInt(fPar5))
                 cCommand = "DRAWBOX (" & (fX + fPar1).ToString & " , " & (fY + fPar2).ToString & " , " & fPar3.ToString &
