@@ -2065,7 +2065,7 @@ n_a:
             myLog.LogFile("CopyDXF", "cDxfZiel", cDxfZiel)
 
             ' Open the Zipfile and correct mit own name ....
-            Dim zipfile As ZipFile = Ionic.Zip.ZipFile.Read(cDxfZiel)
+            Using zipfile As ZipFile = Ionic.Zip.ZipFile.Read(cDxfZiel)
             Dim cAltDatei = Path.GetFileNameWithoutExtension(cDxfFile).ToLower
             Dim cNeuDatei = Path.GetFileNameWithoutExtension(cDxfZiel).ToLower
 
@@ -2083,6 +2083,7 @@ n_a:
             Next
 
             zipfile.Save()
+            End Using
 
         Catch ex As Exception
             myInvTools.SendToInfoWnd("DXF Datei kopiert ERROR cDxfFile :   " & cDxfFile)
@@ -2116,7 +2117,7 @@ n_a:
             myLog.LogFile("CopySTP", "cSTPZiel", cStpZiel)
 
             ' Open the Zipfile and correct mit own name ....
-            Dim zipfile As ZipFile = Ionic.Zip.ZipFile.Read(cStpZiel)
+            Using zipfile As ZipFile = Ionic.Zip.ZipFile.Read(cStpZiel)
             Dim cAltDatei = Path.GetFileNameWithoutExtension(cStpFile).ToLower
             Dim cNeuDatei = Path.GetFileNameWithoutExtension(cStpZiel).ToLower
             myLog.Log("CopySTP", "cZielZip", cStpZiel)
@@ -2133,6 +2134,7 @@ n_a:
             Next
 
             zipfile.Save()
+            End Using
 
         Catch ex As Exception
             myInvTools.SendToInfoWnd("STP Datei kopiert ERROR cStpFile :   " & cStpFile)
