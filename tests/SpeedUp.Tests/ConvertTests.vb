@@ -1,7 +1,7 @@
 Imports SpeedUp.myLib
 
 ''' <summary>
-''' The conversion jobs A4-A7 (Iptup, Iamup, Idwup, Purge) clicked behind the licence check on copies of
+''' The conversion jobs (Iptup, Iamup, Idwup, Purge) clicked behind the licence check on copies of
 ''' the sample documents in Samples/Convert, and the forms the setup program opens for them.
 ''' </summary>
 Public Class ConvertTests

@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports SpeedUp.myLib
 
 ''' <summary>
-''' The jobs that go through the customer form DLL (stand-in stubs/CustomerForm): copy and replace
-''' (A12), editing properties in the form (A10) and the numbering of a new document on save (E3).
+''' The jobs that go through the customer form DLL (stand-in stubs/CustomerForm): copy and replace,
+''' editing properties in the form and the numbering of a new document on save.
 ''' </summary>
 Public Class CopyReplaceTests
 

@@ -2,8 +2,8 @@ Imports SpeedUp.myLib
 Imports Spalte = SpeedUp.FrmAnalyse.eSpalte
 
 ''' <summary>
-''' The drawing tools (A11 analysis, A13 fits table, A14 inspection table, A15 surface-texture note) and
-''' the drawing events (E1 print date, E2 scale property, E5 auto-save), run behind the licence check on
+''' The drawing tools (analysis, fits table, inspection table, surface-texture note) and
+''' the drawing events (print date, scale property, auto-save), run behind the licence check on
 ''' copies of the samples in Samples/Drawing.
 ''' </summary>
 Public Class DrawingToolTests

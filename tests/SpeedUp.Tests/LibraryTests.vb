@@ -1,7 +1,7 @@
 Imports SpeedUp.myLib
 
 ''' <summary>
-''' The iPart library (E4): the window frm_SelectBibo on a library database of Samples/Library, and the
+''' The iPart library: the window frm_SelectBibo on a library database of Samples/Library, and the
 ''' add-in's handlers that name and preset a dropped library part.
 ''' </summary>
 Public Class LibraryTests

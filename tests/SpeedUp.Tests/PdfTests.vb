@@ -5,7 +5,7 @@ Imports PdfSharp.Pdf.Content.Objects
 Imports PdfSharp.Pdf.IO
 
 ''' <summary>
-''' Jobs A8 (IamPdf) and A9 (IdwPdf): BOM/parts list of the active document, export of each row's
+''' The jobs IamPdf and IdwPdf: BOM/parts list of the active document, export of each row's
 ''' drawing, stamp, then copy to the templated name or print through the printer set.
 ''' </summary>
 Public Class PdfTests

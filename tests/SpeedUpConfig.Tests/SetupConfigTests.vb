@@ -6,7 +6,7 @@ Imports SpeedUp_Config.myLib
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The setup program's jobs (shared/jobs.md C1-C8) right behind its licence check: frm_Basis is
+''' The setup program's jobs right behind its licence check: frm_Basis is
 ''' built, Prepare and FillTabs run as Load runs them around the check, then its handlers are
 ''' called as the user's clicks call them and its dialogs answered as the user answers them.
 ''' OK, Esc and the XML editor end the process (End): a job that reaches them runs in a process of
@@ -116,18 +116,18 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C1 Basis"
+#Region "Basis"
 
     ''' <summary>Basis tab: last save, print date and scale properties, vault browser; then OK.</summary>
     <Fact>
-    Public Sub C1_BasisSettingsReachTheFileOnOk()
-        Prozess(NameOf(C1_Schritte), NewConfigFile())
+    Public Sub BasisSettingsReachTheFileOnOk()
+        Prozess(NameOf(BasisSchritte), NewConfigFile())
         Dim cfg As New myCfgCls(eDeploy.RunNormal)
         Assert.Equal({True, True, True, True}, {cfg.Inv.SavMode, cfg.Inv.PrtMode, cfg.Inv.ScaMode, cfg.Inv.VltMode})
         Assert.Equal({"Gespeichert", "Druckdatum", "Massstab"}, {cfg.Inv.SavNam, cfg.Inv.PrtNam, cfg.Inv.ScaNam})
     End Sub
 
-    Private Shared Sub C1_Schritte(frm As frm_Basis)
+    Private Shared Sub BasisSchritte(frm As frm_Basis)
         Auslösen(frm.cb_modLstSav)
         Eingeben(frm.tb_LstSav, "Gespeichert")
         Auslösen(frm.cb_modPrtDat)
@@ -140,14 +140,14 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C2 Disabled commands"
+#Region "Disabled commands"
 
     ''' <summary>
     ''' Disabled commands: switched on, off and on again, one command found by the search and
     ''' ticked, the stored one found and unticked; OK stores only the ticked one (INV_DIS_COMMAND).
     ''' </summary>
     <Fact>
-    Public Sub C2_DisabledCommands_TickedOnesStoredOnOk()
+    Public Sub DisabledCommands_TickedOnesStoredOnOk()
         Dim cFile = NewConfigFile()
         Dim cfg As New myCfgCls(eDeploy.RunNormal)
         cfg.Inv.DisAllCmdList = New ArrayList From {New String() {"0", "Neues Teil", "Teil anlegen", "PartNewCmd", "Teil"},
@@ -156,11 +156,11 @@ Public Class SetupConfigTests
         cfg.Inv.DisVisibel = True
         cfg.save()
 
-        Prozess(NameOf(C2_Schritte), cFile)
+        Prozess(NameOf(BefehleSchritte), cFile)
         Assert.Equal({"DrawingNewCmd"}, New myCfgCls(eDeploy.RunNormal).Inv.DisCmdList.Cast(Of String)())
     End Sub
 
-    Private Shared Sub C2_Schritte(frm As frm_Basis)
+    Private Shared Sub BefehleSchritte(frm As frm_Basis)
         Auslösen(frm.cb_modDisCmd)
         Auslösen(frm.cb_modDisCmd)
         Auslösen(frm.cb_modDisCmd)
@@ -173,24 +173,24 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C3 PDF"
+#Region "PDF"
 
     ''' <summary>
     ''' PDF tab: the PDF INI exported, edited and imported, then OK; a printer set changed in its
     ''' form and saved there, then OK, as the only change (so its form must mark the change).
     ''' </summary>
     <Fact>
-    Public Sub C3_IniExportImportAndPrinterSet_SavedOnOk()
+    Public Sub IniExportImportAndPrinterSet_SavedOnOk()
         Dim cFile = NewConfigFile()
-        Prozess(NameOf(C3_Ini), cFile)
+        Prozess(NameOf(Ini), cFile)
         Assert.Equal({"[PDF]", "Vector_Resolution=720"}, New myCfgCls(eDeploy.RunNormal).ReadXmlArray1("INV_INI_PDF").Cast(Of String)())
 
         cFile = NewConfigFile()
-        Prozess(NameOf(C3_Druckersatz), cFile)
+        Prozess(NameOf(Druckersatz), cFile)
         Assert.Equal("A4 quer", New myCfgCls(eDeploy.RunNormal).ReadXmlArray("PDF_PRT_001")(0)(1))
     End Sub
 
-    Private Shared Sub C3_Ini(frm As frm_Basis)
+    Private Shared Sub Ini(frm As frm_Basis)
         Dim cIni = Path.Combine(Path.GetDirectoryName(MyTools.UserValueLoad(myCfgCls.RegKeyName, "")), "PDF.INI")
         ' Export opens the written file in notepad.exe, which this machine lacks.
         Bedienen(Sub()
@@ -204,7 +204,7 @@ Public Class SetupConfigTests
         Auslösen(frm.bt_Ok)
     End Sub
 
-    Private Shared Sub C3_Druckersatz(frm As frm_Basis)
+    Private Shared Sub Druckersatz(frm As frm_Basis)
         Assert.Empty(Bedienen(Sub() Auslösen(frm.bt_SetupPdfPrint), Sub(f)
                                                                          DirectCast(f, frmSetupPdfPrint).tb_Name.Text = "A4 quer"
                                                                          DirectCast(f, frmSetupPdfPrint).bt_Save.PerformClick()
@@ -214,21 +214,21 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C4 Conversion"
+#Region "Conversion"
 
     ''' <summary>
     ''' Conversion tab: switched on, its settings form (no Inventor here) gets "komplex" and a
     ''' title block row, OK there, then OK.
     ''' </summary>
     <Fact>
-    Public Sub C4_ConversionSettings_SavedOnOk()
-        Prozess(NameOf(C4_Schritte), NewConfigFile())
+    Public Sub ConversionSettings_SavedOnOk()
+        Prozess(NameOf(KonvertierungSchritte), NewConfigFile())
         Dim cfg As New myCfgCls(eDeploy.RunNormal)
         Assert.True(cfg.Cnv.Komplex)
         Assert.Equal({"Titel alt", "Titel neu"}, DirectCast(cfg.Cnv.Title(0), String()))
     End Sub
 
-    Private Shared Sub C4_Schritte(frm As frm_Basis)
+    Private Shared Sub KonvertierungSchritte(frm As frm_Basis)
         Auslösen(frm.cb_modConvert)
         Assert.Equal({"Kein Inventor gefunden"}, Bedienen(Sub() Auslösen(frm.bt_CnvSetup), Sub(f)
                                                                                                 Dim oCnv = DirectCast(f, frm_CnvSetup)
@@ -241,7 +241,7 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C5 Library"
+#Region "Library"
 
     ''' <summary>
     ''' Library tab on the shipped configuration with a column mapped to a part property: iPart mode
@@ -249,7 +249,7 @@ Public Class SetupConfigTests
     ''' makes), one edited, one deleted, Excel export then import, which writes the database.
     ''' </summary>
     <Fact>
-    Public Sub C5_LibraryDatabase_ReadEditDeleteExcelRoundTrip()
+    Public Sub LibraryDatabase_ReadEditDeleteExcelRoundTrip()
         Dim cFile = NewConfigFile()
         Dim cRoot = Path.Combine(Path.GetDirectoryName(cFile), "Bibliothek")
         Directory.CreateDirectory(Path.Combine(cRoot, "Wellen"))
@@ -288,14 +288,14 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C6 Configuration"
+#Region "Configuration"
 
     ''' <summary>
     ''' Change configuration: the dialog that bt_ChangeEnv opens, given another file and OK, stores
     ''' it as the user value (its handler then ends the process).
     ''' </summary>
     <Fact>
-    Public Sub C6_ChangeConfiguration_StoresTheUserValue()
+    Public Sub ChangeConfiguration_StoresTheUserValue()
         Dim cNeu = NewConfigFile()
         NewConfigFile()
         Dim oEnv As New frm_BasSetup
@@ -309,16 +309,16 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C7 XML editor"
+#Region "XML editor"
 
     ''' <summary>The XML editor that bt_EditDB opens: a value changed, saved, editor closed.</summary>
     <Fact>
-    Public Sub C7_XmlEditor_Saves()
-        Prozess(NameOf(C7_Schritte), NewConfigFile())
+    Public Sub XmlEditor_Saves()
+        Prozess(NameOf(XmlEditorSchritte), NewConfigFile())
         Assert.Equal("Wert 1", New myCfgCls(eDeploy.RunNormal).ReadXmlArray1("PDF_ASK")(0))
     End Sub
 
-    Private Shared Sub C7_Schritte(frm As frm_Basis)
+    Private Shared Sub XmlEditorSchritte(frm As frm_Basis)
         Bedienen(Sub() Auslösen(frm.bt_EditDB), Sub(f)
                                                     Dim oEdit = DirectCast(f, xmlEditForm)
                                                     oEdit.lb_Tabellen.SelectedItem = "PDF_ASK"
@@ -330,28 +330,28 @@ Public Class SetupConfigTests
 
 #End Region
 
-#Region "C8 OK / Esc"
+#Region "OK / Esc"
 
     ''' <summary>A change then Esc leaves the file as it was; the same change then OK keeps the old file as .001.</summary>
     <Fact>
-    Public Sub C8_OkWritesNumberedBackup_EscLeavesFile()
+    Public Sub OkWritesNumberedBackup_EscLeavesFile()
         Dim cFile = NewConfigFile()
         Dim cOriginal = File.ReadAllText(cFile)
-        Prozess(NameOf(C8_Esc), cFile)
+        Prozess(NameOf(Esc), cFile)
         Assert.Equal(cOriginal, File.ReadAllText(cFile))
         Assert.False(File.Exists(cFile & ".001"))
 
-        Prozess(NameOf(C8_Ok), cFile)
+        Prozess(NameOf(Ok), cFile)
         Assert.Equal(cOriginal, File.ReadAllText(cFile & ".001"))
         Assert.True(New myCfgCls(eDeploy.RunNormal).Pdf.ZusaFassen)
     End Sub
 
-    Private Shared Sub C8_Esc(frm As frm_Basis)
+    Private Shared Sub Esc(frm As frm_Basis)
         Auslösen(frm.cb_ZuFassen)
         Auslösen(frm.bt_Esc)
     End Sub
 
-    Private Shared Sub C8_Ok(frm As frm_Basis)
+    Private Shared Sub Ok(frm As frm_Basis)
         Auslösen(frm.cb_ZuFassen)
         Auslösen(frm.bt_Ok)
     End Sub
