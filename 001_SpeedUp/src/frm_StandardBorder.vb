@@ -42,26 +42,26 @@ Public Class frm_StandardBorder
         ' CLng throws InvalidCastException on empty or non-numeric text and rounds halves to even,
         ' so "2.5" becomes 2.
         Try
-        iStdRahmen.HorizontalZoneCount = CLng(Me.tb_HorzZone.Text)
+            iStdRahmen.HorizontalZoneCount = CLng(Me.tb_HorzZone.Text)
 
-        ' If none of the three buttons is checked, the mode keeps its default 0, which is no
-        ' BorderType member.
-        If Me.rb_Horz_Alpha.Checked = True Then iStdRahmen.HorizontalZoneLabelMode = BorderType.Text
-        If Me.rb_Horz_Num.Checked = True Then iStdRahmen.HorizontalZoneLabelMode = BorderType.Zahl
-        If Me.rb_Horz_Nix.Checked = True Then iStdRahmen.HorizontalZoneLabelMode = BorderType.Nix
+            ' If none of the three buttons is checked, the mode keeps its default 0, which is no
+            ' BorderType member.
+            If Me.rb_Horz_Alpha.Checked = True Then iStdRahmen.HorizontalZoneLabelMode = BorderType.Text
+            If Me.rb_Horz_Num.Checked = True Then iStdRahmen.HorizontalZoneLabelMode = BorderType.Zahl
+            If Me.rb_Horz_Nix.Checked = True Then iStdRahmen.HorizontalZoneLabelMode = BorderType.Nix
 
-        iStdRahmen.VerticalZoneCount = CLng(Me.tb_VertZone.Text)
+            iStdRahmen.VerticalZoneCount = CLng(Me.tb_VertZone.Text)
 
-        If Me.rb_Vert_Alpha.Checked = True Then iStdRahmen.VerticalZoneLabelMode = BorderType.Text
-        If Me.rb_Vert_Num.Checked = True Then iStdRahmen.VerticalZoneLabelMode = BorderType.Zahl
-        If Me.rb_Vert_Nix.Checked = True Then iStdRahmen.VerticalZoneLabelMode = BorderType.Nix
+            If Me.rb_Vert_Alpha.Checked = True Then iStdRahmen.VerticalZoneLabelMode = BorderType.Text
+            If Me.rb_Vert_Num.Checked = True Then iStdRahmen.VerticalZoneLabelMode = BorderType.Zahl
+            If Me.rb_Vert_Nix.Checked = True Then iStdRahmen.VerticalZoneLabelMode = BorderType.Nix
 
-        ' CDbl parses with the current culture, so a German setting reads "12,5" as 12.5; empty
-        ' text throws.
-        iStdRahmen.BottomMargin = CDbl(Me.tb_BotM.Text)
-        iStdRahmen.TopMargin = CDbl(Me.tb_TopM.Text)
-        iStdRahmen.RightMargin = CDbl(Me.tb_RigM.Text)
-        iStdRahmen.LeftMargin = CDbl(Me.tb_LefM.Text)
+            ' CDbl parses with the current culture, so a German setting reads "12,5" as 12.5; empty
+            ' text throws.
+            iStdRahmen.BottomMargin = CDbl(Me.tb_BotM.Text)
+            iStdRahmen.TopMargin = CDbl(Me.tb_TopM.Text)
+            iStdRahmen.RightMargin = CDbl(Me.tb_RigM.Text)
+            iStdRahmen.LeftMargin = CDbl(Me.tb_LefM.Text)
         Catch ex As InvalidCastException
             MsgBox("Bitte gültige Zahlen für Zonen und Ränder eingeben.")
             Exit Sub

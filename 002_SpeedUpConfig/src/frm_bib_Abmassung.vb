@@ -23,143 +23,64 @@ Partial Public Class frm_Basis
         _oApp.SilentOperation = True
         Try
 
-        For Each oPart In _cAllPartFiles
+            For Each oPart In _cAllPartFiles
 
-            x += 1
-            ToolStripStatusLabel1.Text = "Processing parts: " & x & " of " & (_cAllPartFiles.Length - 1) & "  -  " & oPart
-
-
-            Dim oDoc As Document
-            Dim oDocPart As PartDocument
-            Dim oProps As myInvLib.InvPropsCls
-            Dim cFileName As String
-            Dim dSavedDate As Date
-            Dim cPfad As String
-            Dim cMutterStat As String
-
-            Try
-                ' A file that fails to open is skipped and gets no row.
-                oDoc = _oApp.Documents.Open(oPart, False)
-            Catch ex As Exception
-                Continue For
-            End Try
-
-            Try
-            oDocPart = oDoc
-
-            ' This public field keeps the name of the last file opened, even after the loop ends.
-            _cFullFileName = oDoc.FullFileName
-            oProps = New myInvLib.InvPropsCls(oDoc)
-
-            cFileName = IO.Path.GetFileName(oDocPart.FullFileName)
-            dSavedDate = IO.File.GetLastWriteTime(oDocPart.FullFileName)
-            cPfad = IO.Path.GetDirectoryName(oDocPart.FullFileName)
-            ' Replace removes every occurrence of the root text and is case sensitive. For
-            ' example, root "C:\Lib" and folder "C:\Lib\Screws" give "\Screws".
-            cPfad = cPfad.Replace(tb_BibliotheksRoot.Text, "")
-            ' Single quotes are doubled for the DataTable.Select filter. For example, O'Ring.ipt
-            ' becomes 'O''Ring.ipt'.
-            cMutterStat = "MUTTER_NAME = '" & cFileName.Replace("'", "''") & "' AND MUTTER_PFAD = '" & cPfad.Replace("'", "''") & "'"
+                x += 1
+                ToolStripStatusLabel1.Text = "Processing parts: " & x & " of " & (_cAllPartFiles.Length - 1) & "  -  " & oPart
 
 
-            Dim aFoundDataRows() As DataRow = _myEditDataSet.Tables(0).Select(cMutterStat)
-            If aFoundDataRows.Count = 0 Then
-                Dim odtr As DataRow = _myEditDataSet.Tables(0).NewRow
-                odtr("MUTTER_NAME") = cFileName
-                odtr("MUTTER_PFAD") = cPfad
-                odtr("ART") = "IPT"
-                odtr("MUTTER_DATE") = dSavedDate
-                ' A single space is not empty to the Length = 0 checks in the refresh branch, so
-                ' those checks keep it.
-                odtr("TOCHTER_PFAD") = " "
-                odtr("TOCHTER_NAME") = " "
-                odtr("KOPF") = " "
-                odtr("IMG1") = ImageToByteArray(GetThumb(oDocPart.FullFileName))
-                odtr("IMG2") = ImageToByteArray(ImageList1.Images(6))
-
-                ' Each entry holds the column name in arr(0) and a mapping in arr(3).
-                ' "U->Material" gives type "U" and property "Material", because the name starts at
-                ' index 3. Text without "->" is copied as a literal value. A type letter other
-                ' than U, I, D or E leaves the column unset.
-                For Each arr As String() In _myHeadData
-                    Dim cFldName As String = arr(0)
-                    If arr(3).Length > 0 Then   'HierarchienFeldname
-                        If InStr(arr(3), "->") > 0 Then
-                            Dim cProp As String = arr(3).Substring(3)
-                            Dim cPropTyp As String = arr(3).Substring(0, 1)
-                            If cProp.Length > 0 Then
-                                Select Case cPropTyp
-                                    Case "U"
-                                        odtr(cFldName) = oProps(cProp, "", myInvLib.InvPropsCls.ValExpEnum.Expression)
-                                    Case "I"
-                                        ' A name that is not a member of the enum makes Enum.Parse
-                                        ' throw, and nothing in this method catches it.
-                                        Dim oProp As PropertiesForSummaryInformationEnum = DirectCast([Enum].Parse(GetType(PropertiesForSummaryInformationEnum), cProp), PropertiesForSummaryInformationEnum)
-                                        odtr(cFldName) = oProps.InvSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
-
-                                    Case "D"
-                                        Dim oProp As PropertiesForDocSummaryInformationEnum = DirectCast([Enum].Parse(GetType(PropertiesForDocSummaryInformationEnum), cProp), PropertiesForDocSummaryInformationEnum)
-                                        odtr(cFldName) = oProps.DocSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
-
-                                    Case "E"
-                                        Dim oProp As PropertiesForDesignTrackingPropertiesEnum = DirectCast([Enum].Parse(GetType(PropertiesForDesignTrackingPropertiesEnum), cProp), PropertiesForDesignTrackingPropertiesEnum)
-                                        odtr(cFldName) = oProps.Design(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
-                                End Select
-                            End If
-                        Else
-                            odtr(cFldName) = arr(3)
-                        End If
-                    End If
-                Next arr
-
-                ' A custom iPart factory becomes USER and a standard factory becomes NORM, each
-                ' with its own defaults. A plain part stays IPT and gets only the library head
-                ' default. Images 6, 8 and 9 are the icons for IPT, USER and NORM.
-                If oDocPart.ComponentDefinition.IsiPartFactory Then
-                    If oDocPart.ComponentDefinition.iPartFactory.CustomFactory Then
-                        odtr("ART") = "USER"
-                        odtr("IMG2") = ImageToByteArray(ImageList1.Images(8))
-                        odtr("TOCHTER_PFAD") = _myCfg.Bib.DefCustomPfad
-                        odtr("TOCHTER_NAME") = _myCfg.Bib.DefCustomName
-                        odtr("KOPF") = _myCfg.Bib.DefCustomKopf
-                    End If
-                    If oDocPart.ComponentDefinition.iPartFactory.CustomFactory = False Then
-                        odtr("IMG2") = ImageToByteArray(ImageList1.Images(9))
-                        odtr("ART") = "NORM"
-                        odtr("TOCHTER_PFAD") = _myCfg.Bib.DefNormPfad
-                        odtr("TOCHTER_NAME") = _myCfg.Bib.DefNormName
-                        odtr("KOPF") = _myCfg.Bib.DefNormKopf
-                    End If
-                Else
-                    odtr("KOPF") = _myCfg.Bib.DefBiboKopf
-                End If
-
-                _myEditDataSet.Tables(0).Rows.Add(odtr)
-
-            Else
-                ' An existing row is refreshed only when the file date differs from the stored
-                ' one.
-                Dim cDatum As String
-                Dim cUhr As String
+                Dim oDoc As Document
+                Dim oDocPart As PartDocument
+                Dim oProps As myInvLib.InvPropsCls
+                Dim cFileName As String
+                Dim dSavedDate As Date
+                Dim cPfad As String
+                Dim cMutterStat As String
 
                 Try
-                    cDatum = CDate(aFoundDataRows(0)("MUTTER_DATE")).ToShortDateString
-                    cUhr = CDate(aFoundDataRows(0)("MUTTER_DATE")).ToShortTimeString
+                    ' A file that fails to open is skipped and gets no row.
+                    oDoc = _oApp.Documents.Open(oPart, False)
                 Catch ex As Exception
-                    ' This fallback applies when MUTTER_DATE is empty or not a date.
-                    cDatum = "1.1.1980"
-                    cUhr = "12:00:00"
+                    Continue For
                 End Try
 
-                ' The row is refreshed when the short date or the short time differs.
-                ' The comparison is at minute resolution and depends on the current culture.
-                If dSavedDate.ToShortDateString <> cDatum OrElse dSavedDate.ToShortTimeString <> cUhr Then
-                        aFoundDataRows(0)("ART") = "IPT"
-                        aFoundDataRows(0)("IMG1") = ImageToByteArray(GetThumb(oDocPart.FullFileName))
-                        aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(6))
-                        aFoundDataRows(0)("MUTTER_DATE") = dSavedDate
+                Try
+                    oDocPart = oDoc
+
+                    ' This public field keeps the name of the last file opened, even after the loop ends.
+                    _cFullFileName = oDoc.FullFileName
+                    oProps = New myInvLib.InvPropsCls(oDoc)
+
+                    cFileName = IO.Path.GetFileName(oDocPart.FullFileName)
+                    dSavedDate = IO.File.GetLastWriteTime(oDocPart.FullFileName)
+                    cPfad = IO.Path.GetDirectoryName(oDocPart.FullFileName)
+                    ' Replace removes every occurrence of the root text and is case sensitive. For
+                    ' example, root "C:\Lib" and folder "C:\Lib\Screws" give "\Screws".
+                    cPfad = cPfad.Replace(tb_BibliotheksRoot.Text, "")
+                    ' Single quotes are doubled for the DataTable.Select filter. For example, O'Ring.ipt
+                    ' becomes 'O''Ring.ipt'.
+                    cMutterStat = "MUTTER_NAME = '" & cFileName.Replace("'", "''") & "' AND MUTTER_PFAD = '" & cPfad.Replace("'", "''") & "'"
 
 
+                    Dim aFoundDataRows() As DataRow = _myEditDataSet.Tables(0).Select(cMutterStat)
+                    If aFoundDataRows.Count = 0 Then
+                        Dim odtr As DataRow = _myEditDataSet.Tables(0).NewRow
+                        odtr("MUTTER_NAME") = cFileName
+                        odtr("MUTTER_PFAD") = cPfad
+                        odtr("ART") = "IPT"
+                        odtr("MUTTER_DATE") = dSavedDate
+                        ' A single space is not empty to the Length = 0 checks in the refresh branch, so
+                        ' those checks keep it.
+                        odtr("TOCHTER_PFAD") = " "
+                        odtr("TOCHTER_NAME") = " "
+                        odtr("KOPF") = " "
+                        odtr("IMG1") = ImageToByteArray(GetThumb(oDocPart.FullFileName))
+                        odtr("IMG2") = ImageToByteArray(ImageList1.Images(6))
+
+                        ' Each entry holds the column name in arr(0) and a mapping in arr(3).
+                        ' "U->Material" gives type "U" and property "Material", because the name starts at
+                        ' index 3. Text without "->" is copied as a literal value. A type letter other
+                        ' than U, I, D or E leaves the column unset.
                         For Each arr As String() In _myHeadData
                             Dim cFldName As String = arr(0)
                             If arr(3).Length > 0 Then   'HierarchienFeldname
@@ -169,65 +90,144 @@ Partial Public Class frm_Basis
                                     If cProp.Length > 0 Then
                                         Select Case cPropTyp
                                             Case "U"
-                                                aFoundDataRows(0)(cFldName) = oProps(cProp, "", myInvLib.InvPropsCls.ValExpEnum.Expression)
+                                                odtr(cFldName) = oProps(cProp, "", myInvLib.InvPropsCls.ValExpEnum.Expression)
                                             Case "I"
+                                                ' A name that is not a member of the enum makes Enum.Parse
+                                                ' throw, and nothing in this method catches it.
                                                 Dim oProp As PropertiesForSummaryInformationEnum = DirectCast([Enum].Parse(GetType(PropertiesForSummaryInformationEnum), cProp), PropertiesForSummaryInformationEnum)
-                                                aFoundDataRows(0)(cFldName) = oProps.InvSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
+                                                odtr(cFldName) = oProps.InvSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
 
                                             Case "D"
                                                 Dim oProp As PropertiesForDocSummaryInformationEnum = DirectCast([Enum].Parse(GetType(PropertiesForDocSummaryInformationEnum), cProp), PropertiesForDocSummaryInformationEnum)
-                                                aFoundDataRows(0)(cFldName) = oProps.DocSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
+                                                odtr(cFldName) = oProps.DocSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
 
                                             Case "E"
                                                 Dim oProp As PropertiesForDesignTrackingPropertiesEnum = DirectCast([Enum].Parse(GetType(PropertiesForDesignTrackingPropertiesEnum), cProp), PropertiesForDesignTrackingPropertiesEnum)
-                                                aFoundDataRows(0)(cFldName) = oProps.Design(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
+                                                odtr(cFldName) = oProps.Design(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
                                         End Select
                                     End If
                                 Else
-                                    aFoundDataRows(0)(cFldName) = arr(3)
+                                    odtr(cFldName) = arr(3)
                                 End If
                             End If
                         Next arr
 
+                        ' A custom iPart factory becomes USER and a standard factory becomes NORM, each
+                        ' with its own defaults. A plain part stays IPT and gets only the library head
+                        ' default. Images 6, 8 and 9 are the icons for IPT, USER and NORM.
                         If oDocPart.ComponentDefinition.IsiPartFactory Then
                             If oDocPart.ComponentDefinition.iPartFactory.CustomFactory Then
-                                aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(8))
-                                aFoundDataRows(0)("ART") = "USER"
-                                ' On refresh, the defaults only fill empty fields, so values
-                                ' edited in the table survive. IMG2 and ART are always
-                                ' overwritten.
-                                If aFoundDataRows(0)("TOCHTER_PFAD").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_PFAD") = _myCfg.Bib.DefCustomPfad
-                                If aFoundDataRows(0)("TOCHTER_NAME").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_NAME") = _myCfg.Bib.DefCustomName
-                                If aFoundDataRows(0)("KOPF").ToString.Length = 0 Then aFoundDataRows(0)("KOPF") = _myCfg.Bib.DefCustomKopf
+                                odtr("ART") = "USER"
+                                odtr("IMG2") = ImageToByteArray(ImageList1.Images(8))
+                                odtr("TOCHTER_PFAD") = _myCfg.Bib.DefCustomPfad
+                                odtr("TOCHTER_NAME") = _myCfg.Bib.DefCustomName
+                                odtr("KOPF") = _myCfg.Bib.DefCustomKopf
                             End If
-
                             If oDocPart.ComponentDefinition.iPartFactory.CustomFactory = False Then
-                                aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(9))
-                                aFoundDataRows(0)("ART") = "NORM"
-                                If aFoundDataRows(0)("TOCHTER_PFAD").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_PFAD") = _myCfg.Bib.DefNormPfad
-                                If aFoundDataRows(0)("TOCHTER_NAME").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_NAME") = _myCfg.Bib.DefNormName
-                                If aFoundDataRows(0)("KOPF").ToString.Length = 0 Then aFoundDataRows(0)("KOPF") = _myCfg.Bib.DefNormKopf
+                                odtr("IMG2") = ImageToByteArray(ImageList1.Images(9))
+                                odtr("ART") = "NORM"
+                                odtr("TOCHTER_PFAD") = _myCfg.Bib.DefNormPfad
+                                odtr("TOCHTER_NAME") = _myCfg.Bib.DefNormName
+                                odtr("KOPF") = _myCfg.Bib.DefNormKopf
                             End If
-
                         Else
-                            If aFoundDataRows(0)("KOPF").ToString.Length = 0 Then aFoundDataRows(0)("KOPF") = _myCfg.Bib.DefBiboKopf
+                            odtr("KOPF") = _myCfg.Bib.DefBiboKopf
+                        End If
+
+                        _myEditDataSet.Tables(0).Rows.Add(odtr)
+
+                    Else
+                        ' An existing row is refreshed only when the file date differs from the stored
+                        ' one.
+                        Dim cDatum As String
+                        Dim cUhr As String
+
+                        Try
+                            cDatum = CDate(aFoundDataRows(0)("MUTTER_DATE")).ToShortDateString
+                            cUhr = CDate(aFoundDataRows(0)("MUTTER_DATE")).ToShortTimeString
+                        Catch ex As Exception
+                            ' This fallback applies when MUTTER_DATE is empty or not a date.
+                            cDatum = "1.1.1980"
+                            cUhr = "12:00:00"
+                        End Try
+
+                        ' The row is refreshed when the short date or the short time differs.
+                        ' The comparison is at minute resolution and depends on the current culture.
+                        If dSavedDate.ToShortDateString <> cDatum OrElse dSavedDate.ToShortTimeString <> cUhr Then
+                            aFoundDataRows(0)("ART") = "IPT"
+                            aFoundDataRows(0)("IMG1") = ImageToByteArray(GetThumb(oDocPart.FullFileName))
+                            aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(6))
+                            aFoundDataRows(0)("MUTTER_DATE") = dSavedDate
+
+
+                            For Each arr As String() In _myHeadData
+                                Dim cFldName As String = arr(0)
+                                If arr(3).Length > 0 Then   'HierarchienFeldname
+                                    If InStr(arr(3), "->") > 0 Then
+                                        Dim cProp As String = arr(3).Substring(3)
+                                        Dim cPropTyp As String = arr(3).Substring(0, 1)
+                                        If cProp.Length > 0 Then
+                                            Select Case cPropTyp
+                                                Case "U"
+                                                    aFoundDataRows(0)(cFldName) = oProps(cProp, "", myInvLib.InvPropsCls.ValExpEnum.Expression)
+                                                Case "I"
+                                                    Dim oProp As PropertiesForSummaryInformationEnum = DirectCast([Enum].Parse(GetType(PropertiesForSummaryInformationEnum), cProp), PropertiesForSummaryInformationEnum)
+                                                    aFoundDataRows(0)(cFldName) = oProps.InvSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
+
+                                                Case "D"
+                                                    Dim oProp As PropertiesForDocSummaryInformationEnum = DirectCast([Enum].Parse(GetType(PropertiesForDocSummaryInformationEnum), cProp), PropertiesForDocSummaryInformationEnum)
+                                                    aFoundDataRows(0)(cFldName) = oProps.DocSum(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
+
+                                                Case "E"
+                                                    Dim oProp As PropertiesForDesignTrackingPropertiesEnum = DirectCast([Enum].Parse(GetType(PropertiesForDesignTrackingPropertiesEnum), cProp), PropertiesForDesignTrackingPropertiesEnum)
+                                                    aFoundDataRows(0)(cFldName) = oProps.Design(oProp, myInvLib.InvPropsCls.ValExpEnum.Expression)
+                                            End Select
+                                        End If
+                                    Else
+                                        aFoundDataRows(0)(cFldName) = arr(3)
+                                    End If
+                                End If
+                            Next arr
+
+                            If oDocPart.ComponentDefinition.IsiPartFactory Then
+                                If oDocPart.ComponentDefinition.iPartFactory.CustomFactory Then
+                                    aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(8))
+                                    aFoundDataRows(0)("ART") = "USER"
+                                    ' On refresh, the defaults only fill empty fields, so values
+                                    ' edited in the table survive. IMG2 and ART are always
+                                    ' overwritten.
+                                    If aFoundDataRows(0)("TOCHTER_PFAD").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_PFAD") = _myCfg.Bib.DefCustomPfad
+                                    If aFoundDataRows(0)("TOCHTER_NAME").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_NAME") = _myCfg.Bib.DefCustomName
+                                    If aFoundDataRows(0)("KOPF").ToString.Length = 0 Then aFoundDataRows(0)("KOPF") = _myCfg.Bib.DefCustomKopf
+                                End If
+
+                                If oDocPart.ComponentDefinition.iPartFactory.CustomFactory = False Then
+                                    aFoundDataRows(0)("IMG2") = ImageToByteArray(ImageList1.Images(9))
+                                    aFoundDataRows(0)("ART") = "NORM"
+                                    If aFoundDataRows(0)("TOCHTER_PFAD").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_PFAD") = _myCfg.Bib.DefNormPfad
+                                    If aFoundDataRows(0)("TOCHTER_NAME").ToString.Length = 0 Then aFoundDataRows(0)("TOCHTER_NAME") = _myCfg.Bib.DefNormName
+                                    If aFoundDataRows(0)("KOPF").ToString.Length = 0 Then aFoundDataRows(0)("KOPF") = _myCfg.Bib.DefNormKopf
+                                End If
+
+                            Else
+                                If aFoundDataRows(0)("KOPF").ToString.Length = 0 Then aFoundDataRows(0)("KOPF") = _myCfg.Bib.DefBiboKopf
+
+                            End If
 
                         End If
 
-                End If
+                    End If
 
-            End If
+                Finally
+                    ' In the Inventor API, True means skip saving, so the library files are never written
+                    ' back.
+                    oDoc.Close(True)
+                End Try
 
-            Finally
-            ' In the Inventor API, True means skip saving, so the library files are never written
-            ' back.
-            oDoc.Close(True)
-            End Try
-
-        Next oPart
+            Next oPart
 
         Finally
-        _oApp.SilentOperation = False
+            _oApp.SilentOperation = False
         End Try
 
     End Sub

@@ -319,24 +319,24 @@ Public Module MyTools
             xmlDoc = New Xml.XmlDocument
             ' A missing file throws here, and the grid stays unchanged.
             Using fs As New System.IO.FileStream(cConfPath & "" & cName & ".xml", IO.FileMode.Open, IO.FileAccess.Read)
-            xmlDoc.Load(fs)
-            myNodeList = xmlDoc.GetElementsByTagName("column")
-            For nRow = 0 To myNodeList.Count - 1
-                myNodeList(nRow).ChildNodes.Item(0).InnerText.Trim()
-                ' Child nodes are read by position: Name, width, headertext, displayindex,
-                ' visible. This must match the write order in DataGridViewSettingSave.
-                Dim cName0 As String = myNodeList(nRow).ChildNodes.Item(0).InnerText.Trim()
-                Dim nWidth As Integer = Integer.Parse(myNodeList(nRow).ChildNodes.Item(1).InnerText.Trim())
-                Dim cHeaderText As String = myNodeList(nRow).ChildNodes.Item(2).InnerText.Trim()
-                Dim nDisplIndex As Integer = Integer.Parse(myNodeList(nRow).ChildNodes.Item(3).InnerText.Trim())
-                Dim bVisible As Boolean = Convert.ToBoolean(myNodeList(nRow).ChildNodes.Item(4).InnerText.Trim())
-                ' An unknown column name or a parse error ends the loop silently. Columns after
-                ' that keep their current layout.
-                dgv.Columns.Item(cName0).Width = nWidth
-                dgv.Columns.Item(cName0).HeaderText = cHeaderText
-                dgv.Columns.Item(cName0).DisplayIndex = nDisplIndex
-                dgv.Columns.Item(cName0).Visible = bVisible
-            Next
+                xmlDoc.Load(fs)
+                myNodeList = xmlDoc.GetElementsByTagName("column")
+                For nRow = 0 To myNodeList.Count - 1
+                    myNodeList(nRow).ChildNodes.Item(0).InnerText.Trim()
+                    ' Child nodes are read by position: Name, width, headertext, displayindex,
+                    ' visible. This must match the write order in DataGridViewSettingSave.
+                    Dim cName0 As String = myNodeList(nRow).ChildNodes.Item(0).InnerText.Trim()
+                    Dim nWidth As Integer = Integer.Parse(myNodeList(nRow).ChildNodes.Item(1).InnerText.Trim())
+                    Dim cHeaderText As String = myNodeList(nRow).ChildNodes.Item(2).InnerText.Trim()
+                    Dim nDisplIndex As Integer = Integer.Parse(myNodeList(nRow).ChildNodes.Item(3).InnerText.Trim())
+                    Dim bVisible As Boolean = Convert.ToBoolean(myNodeList(nRow).ChildNodes.Item(4).InnerText.Trim())
+                    ' An unknown column name or a parse error ends the loop silently. Columns after
+                    ' that keep their current layout.
+                    dgv.Columns.Item(cName0).Width = nWidth
+                    dgv.Columns.Item(cName0).HeaderText = cHeaderText
+                    dgv.Columns.Item(cName0).DisplayIndex = nDisplIndex
+                    dgv.Columns.Item(cName0).Visible = bVisible
+                Next
             End Using
         Catch
         End Try

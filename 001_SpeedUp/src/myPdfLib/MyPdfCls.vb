@@ -2066,23 +2066,23 @@ n_a:
 
             ' Open the Zipfile and correct mit own name ....
             Using zipfile As ZipFile = Ionic.Zip.ZipFile.Read(cDxfZiel)
-            Dim cAltDatei = Path.GetFileNameWithoutExtension(cDxfFile).ToLower
-            Dim cNeuDatei = Path.GetFileNameWithoutExtension(cDxfZiel).ToLower
+                Dim cAltDatei = Path.GetFileNameWithoutExtension(cDxfFile).ToLower
+                Dim cNeuDatei = Path.GetFileNameWithoutExtension(cDxfZiel).ToLower
 
-            myLog.Log("CopyDXF", "cZielZip", cDxfZiel)
+                myLog.Log("CopyDXF", "cZielZip", cDxfZiel)
 
-            For i As Integer = 0 To zipfile.Count - 1
-                Dim entry As ZipEntry = zipfile(i)
+                For i As Integer = 0 To zipfile.Count - 1
+                    Dim entry As ZipEntry = zipfile(i)
 
-                If entry.FileName.ToLower.StartsWith(cAltDatei) Then
-                    myLog.Log("CopyDXF", "cAltDatei", cAltDatei)
-                    myLog.Log("CopyDXF", "cNeuDatei", cNeuDatei)
-                    entry.FileName = entry.FileName.ToLower.Replace(cAltDatei, cNeuDatei)
-                    entry.Comment = "Originalfile " & cAltDatei
-                End If
-            Next
+                    If entry.FileName.ToLower.StartsWith(cAltDatei) Then
+                        myLog.Log("CopyDXF", "cAltDatei", cAltDatei)
+                        myLog.Log("CopyDXF", "cNeuDatei", cNeuDatei)
+                        entry.FileName = entry.FileName.ToLower.Replace(cAltDatei, cNeuDatei)
+                        entry.Comment = "Originalfile " & cAltDatei
+                    End If
+                Next
 
-            zipfile.Save()
+                zipfile.Save()
             End Using
 
         Catch ex As Exception
@@ -2118,22 +2118,22 @@ n_a:
 
             ' Open the Zipfile and correct mit own name ....
             Using zipfile As ZipFile = Ionic.Zip.ZipFile.Read(cStpZiel)
-            Dim cAltDatei = Path.GetFileNameWithoutExtension(cStpFile).ToLower
-            Dim cNeuDatei = Path.GetFileNameWithoutExtension(cStpZiel).ToLower
-            myLog.Log("CopySTP", "cZielZip", cStpZiel)
+                Dim cAltDatei = Path.GetFileNameWithoutExtension(cStpFile).ToLower
+                Dim cNeuDatei = Path.GetFileNameWithoutExtension(cStpZiel).ToLower
+                myLog.Log("CopySTP", "cZielZip", cStpZiel)
 
-            For i As Integer = 0 To zipfile.Count - 1
-                Dim entry As ZipEntry = zipfile(i)
+                For i As Integer = 0 To zipfile.Count - 1
+                    Dim entry As ZipEntry = zipfile(i)
 
-                If entry.FileName.ToLower.StartsWith(cAltDatei) Then
-                    myLog.Log("CopySTP", "cAltDatei", cAltDatei)
-                    myLog.Log("CopySTP", "cNeuDatei", cNeuDatei)
-                    entry.FileName = entry.FileName.ToLower.Replace(cAltDatei, cNeuDatei)
-                    entry.Comment = "Originalfile " & cAltDatei
-                End If
-            Next
+                    If entry.FileName.ToLower.StartsWith(cAltDatei) Then
+                        myLog.Log("CopySTP", "cAltDatei", cAltDatei)
+                        myLog.Log("CopySTP", "cNeuDatei", cNeuDatei)
+                        entry.FileName = entry.FileName.ToLower.Replace(cAltDatei, cNeuDatei)
+                        entry.Comment = "Originalfile " & cAltDatei
+                    End If
+                Next
 
-            zipfile.Save()
+                zipfile.Save()
             End Using
 
         Catch ex As Exception

@@ -125,28 +125,28 @@ Namespace myPdfLib
                 Dim myDirectory As DirectoryEntry
                 myDirectory = New DirectoryEntry("LDAP://" + strDomain)
                 Using myDirectory
-                Dim mySearcher As DirectorySearcher
-                mySearcher = New DirectorySearcher(myDirectory)
-                Using mySearcher
-                ' The backslash is escaped first, because escaping it later would double the
-                ' escapes added for the other characters.
-                Dim cFilterUser As String = If(userid, "").Replace("\", "\5c").Replace("*", "\2a").Replace("(", "\28").Replace(")", "\29").Replace(ChrW(0), "\00")
-                mySearcher.Filter = "(samAccountName=" & cFilterUser & ")"
-                mySearcher.PropertiesToLoad.Add("GivenName")
-                mySearcher.PropertiesToLoad.Add("sn")
-                Dim result As SearchResult
-                result = mySearcher.FindOne
-                If result Is Nothing Then
-                    Return ""
-                End If
-                Dim user As DirectoryEntry
-                user = result.GetDirectoryEntry
-                Using user
-                ' The result has the form "surname, given name", and an account without one of
-                ' these fields fails into the Catch.
-                Return (user.Properties("sn").Value.ToString + ", " + user.Properties("GivenName").Value.ToString)
-                End Using
-                End Using
+                    Dim mySearcher As DirectorySearcher
+                    mySearcher = New DirectorySearcher(myDirectory)
+                    Using mySearcher
+                        ' The backslash is escaped first, because escaping it later would double the
+                        ' escapes added for the other characters.
+                        Dim cFilterUser As String = If(userid, "").Replace("\", "\5c").Replace("*", "\2a").Replace("(", "\28").Replace(")", "\29").Replace(ChrW(0), "\00")
+                        mySearcher.Filter = "(samAccountName=" & cFilterUser & ")"
+                        mySearcher.PropertiesToLoad.Add("GivenName")
+                        mySearcher.PropertiesToLoad.Add("sn")
+                        Dim result As SearchResult
+                        result = mySearcher.FindOne
+                        If result Is Nothing Then
+                            Return ""
+                        End If
+                        Dim user As DirectoryEntry
+                        user = result.GetDirectoryEntry
+                        Using user
+                            ' The result has the form "surname, given name", and an account without one of
+                            ' these fields fails into the Catch.
+                            Return (user.Properties("sn").Value.ToString + ", " + user.Properties("GivenName").Value.ToString)
+                        End Using
+                    End Using
                 End Using
             Catch e As Exception
                 ' The exception text is returned as the name, so callers get a message rather than

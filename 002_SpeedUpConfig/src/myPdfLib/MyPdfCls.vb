@@ -1680,28 +1680,28 @@ Namespace myPdfLib
 
 				Using zip As ZipFile = ZipFile.Read(cZielDatei)
 
-				Dim cSourceFileName As String = IO.Path.GetFileNameWithoutExtension(cDxfFile).ToLower
-				Dim cZielFileName As String = IO.Path.GetFileNameWithoutExtension(cZielDatei).ToLower
+					Dim cSourceFileName As String = IO.Path.GetFileNameWithoutExtension(cDxfFile).ToLower
+					Dim cZielFileName As String = IO.Path.GetFileNameWithoutExtension(cZielDatei).ToLower
 
-				myLog.Log("CopyDXF", "cZielZip", cZielDatei)
+					myLog.Log("CopyDXF", "cZielZip", cZielDatei)
 
-				' Entries whose names start with the source base name are renamed to the target
-				' base name. For "P100.idw.dxf.zip" copied to "B1.dxf.zip", the entry
-				' "p100.idw.dxf" becomes "b1.dxf". Renamed entries are stored in lower case, and
-				' other entries keep their names.
-				For idx As Integer = 0 To zip.Count - 1
-					Dim e As ZipEntry = zip.Item(idx)
-					If e.FileName.ToLower.StartsWith(cSourceFileName) Then
-						myLog.Log("CopyDXF", "cAltDatei", cSourceFileName)
-						myLog.Log("CopyDXF", "cNeuDatei", cZielFileName)
-						e.FileName = e.FileName.ToLower.Replace(cSourceFileName, cZielFileName)
-						e.Comment = "Originalfile " + cSourceFileName
-					End If
-				Next
+					' Entries whose names start with the source base name are renamed to the target
+					' base name. For "P100.idw.dxf.zip" copied to "B1.dxf.zip", the entry
+					' "p100.idw.dxf" becomes "b1.dxf". Renamed entries are stored in lower case, and
+					' other entries keep their names.
+					For idx As Integer = 0 To zip.Count - 1
+						Dim e As ZipEntry = zip.Item(idx)
+						If e.FileName.ToLower.StartsWith(cSourceFileName) Then
+							myLog.Log("CopyDXF", "cAltDatei", cSourceFileName)
+							myLog.Log("CopyDXF", "cNeuDatei", cZielFileName)
+							e.FileName = e.FileName.ToLower.Replace(cSourceFileName, cZielFileName)
+							e.Comment = "Originalfile " + cSourceFileName
+						End If
+					Next
 
-				' Saves only the copied target archive. The source zip beside the drawing keeps
-				' its original entry names.
-				zip.Save()
+					' Saves only the copied target archive. The source zip beside the drawing keeps
+					' its original entry names.
+					zip.Save()
 				End Using
 
 			Catch ex As Exception
@@ -1746,22 +1746,22 @@ Namespace myPdfLib
 
 				Using zip As ZipFile = ZipFile.Read(cZielDatei)
 
-				Dim cSourceFileName As String = IO.Path.GetFileNameWithoutExtension(cStpFile).ToLower
-				Dim cZielFileName As String = IO.Path.GetFileNameWithoutExtension(cZielDatei).ToLower
+					Dim cSourceFileName As String = IO.Path.GetFileNameWithoutExtension(cStpFile).ToLower
+					Dim cZielFileName As String = IO.Path.GetFileNameWithoutExtension(cZielDatei).ToLower
 
-				myLog.Log("CopySTP", "cZielZip", cZielDatei)
+					myLog.Log("CopySTP", "cZielZip", cZielDatei)
 
-				For idx As Integer = 0 To zip.Count - 1
-					Dim e As ZipEntry = zip.Item(idx)
-					If e.FileName.ToLower.StartsWith(cSourceFileName) Then
-						myLog.Log("CopySTP", "cAltDatei", cSourceFileName)
-						myLog.Log("CopySTP", "cNeuDatei", cZielFileName)
-						e.FileName = e.FileName.ToLower.Replace(cSourceFileName, cZielFileName)
-						e.Comment = "Originalfile " + cSourceFileName
-					End If
-				Next
+					For idx As Integer = 0 To zip.Count - 1
+						Dim e As ZipEntry = zip.Item(idx)
+						If e.FileName.ToLower.StartsWith(cSourceFileName) Then
+							myLog.Log("CopySTP", "cAltDatei", cSourceFileName)
+							myLog.Log("CopySTP", "cNeuDatei", cZielFileName)
+							e.FileName = e.FileName.ToLower.Replace(cSourceFileName, cZielFileName)
+							e.Comment = "Originalfile " + cSourceFileName
+						End If
+					Next
 
-				zip.Save()
+					zip.Save()
 				End Using
 
 			Catch ex As Exception
