@@ -534,7 +534,7 @@ Public Class frm_CnvSetup
     ''' </summary>
     Private Sub GetInventor()
         Try
-            _oApp = DirectCast(SpeedUpSrv.InventorApplication, Inventor.Application)
+            _oApp = SpeedUpSrv.InventorApplication
         Catch
             _oApp = Nothing
             MessageBox.Show("Kein Inventor gefunden")

@@ -791,7 +791,7 @@ Public Class ParaCls
         Try
             oPara = CType(oMDef.Item(cName), Inventor.ModelParameter)
         Catch
-            oPara = CType(oMDef.AddByValue(Eh_2_Cm(nWert, cEh), MachNormalEnum(cEh), cName), Inventor.ModelParameter)
+            oPara = oMDef.AddByValue(Eh_2_Cm(nWert, cEh), MachNormalEnum(cEh), cName)
 
         End Try
         oPara.Value = Eh_2_Cm(nWert, cEh)

@@ -457,10 +457,10 @@ Public Class PropsCls
         _oPrpLst = New List(Of ClsPropertySet)
         Dim oSumProps As PropertySet = _oInvDoc.PropertySets.Item(GetCLSID(PropertyArt.InvSum))
         Dim oTitle As Inventor.Property = oSumProps.Item("Title")
-        _oPrpLst.Add(New ClsPropertySet("SUM", oTitle.Name, If(CStr(oTitle.Expression).StartsWith("="), CStr(oTitle.Expression), CStr(oTitle.Value))))
+        _oPrpLst.Add(New ClsPropertySet("SUM", oTitle.Name, If(oTitle.Expression.StartsWith("="), oTitle.Expression, CStr(oTitle.Value))))
         Dim oUserProps As PropertySet = _oInvDoc.PropertySets.Item(GetCLSID(PropertyArt.Custom))
         For Each oProp As Inventor.Property In oUserProps
-            _oPrpLst.Add(New ClsPropertySet("USER", oProp.Name, If(CStr(oProp.Expression).StartsWith("="), CStr(oProp.Expression), CStr(oProp.Value))))
+            _oPrpLst.Add(New ClsPropertySet("USER", oProp.Name, If(oProp.Expression.StartsWith("="), oProp.Expression, CStr(oProp.Value))))
         Next
     End Sub
 
