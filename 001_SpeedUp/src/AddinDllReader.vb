@@ -13,9 +13,7 @@ Public Class AddinDllReader
 #End Region
 
     Public Sub New(ByVal dllPath As String, ByVal className As String)
-        Dim oAsm As Assembly = Assembly.LoadFrom(dllPath)
-
-        _dllTyp = oAsm.GetTypes().FirstOrDefault(Function(t) t.Name = className)
+        _dllTyp = Assembly.LoadFrom(dllPath).GetTypes().FirstOrDefault(Function(t) t.Name = className)
         If _dllTyp Is Nothing Then
             Throw New Exception("Klasse " & className & " nicht gefunden in " & dllPath)
         End If

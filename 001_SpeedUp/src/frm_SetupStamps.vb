@@ -275,9 +275,7 @@ Public Class frm_SetupStamps
 
         If dr = Windows.Forms.DialogResult.Yes Then
 
-            Dim nStamp As Integer = lbSet.SelectedIndex
-
-            _aStampSet.RemoveAt(nStamp)
+            _aStampSet.RemoveAt(lbSet.SelectedIndex)
             _lChange = True
 
             NeueMaske(_cStampSetNr)

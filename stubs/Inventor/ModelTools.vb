@@ -6,8 +6,7 @@ Namespace Inventor
 
         ''' <summary>The open document whose XML holds the element; Nothing for a transient element.</summary>
         Friend Function OwnerDocument(el As XElement) As Document
-            Dim root = el.AncestorsAndSelf("Document").FirstOrDefault()
-            Return root?.Annotation(Of Document)()
+            Return el.AncestorsAndSelf("Document").FirstOrDefault()?.Annotation(Of Document)()
         End Function
 
         ''' <summary>A referenced file name made absolute against the folder of the element's document.</summary>

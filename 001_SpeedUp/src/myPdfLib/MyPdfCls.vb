@@ -1410,8 +1410,7 @@ n_a:
 
     Private Sub SuchPropertySet(cModus As String)
 
-        Dim oApp As Inventor.Application = _oApp
-        Dim oAssDoc As Inventor.AssemblyDocument = CType(oApp.ActiveDocument, Inventor.AssemblyDocument)
+        Dim oAssDoc As Inventor.AssemblyDocument = CType(_oApp.ActiveDocument, Inventor.AssemblyDocument)
 
         Dim oBOMDoc As Inventor.AssemblyComponentDefinition = oAssDoc.ComponentDefinition
         Dim oBOM As Inventor.BOM = oBOMDoc.BOM
