@@ -509,11 +509,11 @@ Namespace Inventor
     End Class
 
     Public Class BrowserNode
-        Private ReadOnly _pane As _Document
+        Private ReadOnly _paneDoc As _Document
         Private _children As BrowserNodesEnumerator
 
         Friend Sub New(paneDoc As _Document, doc As Document)
-            _pane = paneDoc
+            _paneDoc = paneDoc
             NativeObject = doc
             BrowserNodeDefinition = New BrowserNodeDefinition(doc)
         End Sub
@@ -527,7 +527,7 @@ Namespace Inventor
                 If _children Is Nothing Then
                     _children = New BrowserNodesEnumerator
                     For Each d In CType(NativeObject, Document).ReferencedDocuments.List
-                        _children.List.Add(New BrowserNode(_pane, d))
+                        _children.List.Add(New BrowserNode(_paneDoc, d))
                     Next
                 End If
                 Return _children
@@ -537,7 +537,7 @@ Namespace Inventor
         ''' <summary>True when the pane's document has the node's document (or an occurrence of it) selected.</summary>
         Public ReadOnly Property Selected As Boolean
             Get
-                Return _pane.SelectSet.ContainsDocument(CType(NativeObject, Document))
+                Return _paneDoc.SelectSet.ContainsDocument(CType(NativeObject, Document))
             End Get
         End Property
     End Class
