@@ -137,35 +137,37 @@ Partial Public Class frm_Basis
             Next
 
             ' xml write back
-            Dim myIPartStandardDBsSerializer As XmlSerializer = New XmlSerializer(GetType(DataSet))
-            ' The new XML is written to a separate file first. The old file is deleted only
-            ' after that file is complete, and is then replaced by it.
-            Dim strTmpPfad As String = _myCfg.Bib.BibliotheksPfad & ".tmp"
-            Dim myIPartStandardDBsFile As FileStream = New FileStream(strTmpPfad,
-                                    FileMode.Create)
-
-            If myIPartStandardDBsFile.CanWrite() Then
-                Try
-                    myIPartStandardDBsSerializer.Serialize(myIPartStandardDBsFile, _myEditDataSet)
-                Finally
-                    myIPartStandardDBsFile.Close()
-                End Try
-                If File.Exists(_myCfg.Bib.BibliotheksPfad) Then
-                    File.Delete(_myCfg.Bib.BibliotheksPfad)
-                End If
-                File.Move(strTmpPfad, _myCfg.Bib.BibliotheksPfad)
-                MessageBox.Show("Daten aus Excel übernommen und gespeichert !", "Excel Import ...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-                ' Import is disabled and the workbook closed only after a successful save. On a
-                ' read-only file the sheet stays open and the import can be repeated.
-                bt_Import.Enabled = False
-                _workBook.Close()
-            Else
-                MessageBox.Show("Die iParts DB  :  " & _myCfg.Bib.BibliotheksPfad & " ist schreibgeschützt ! " & vbCrLf & vbCrLf & "Änderungen wurden nicht gesichert", "Hinweis ...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-            End If
+            BibliothekSpeichern()
+            MessageBox.Show("Daten aus Excel übernommen und gespeichert !", "Excel Import ...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            ' Import is disabled and the workbook closed only after a successful save. When the
+            ' save fails, e.g. on a read-only file, the sheet stays open and the import can be
+            ' repeated.
+            bt_Import.Enabled = False
+            _workBook.Close()
             ToolStripStatusLabel1.Text = strStatus
         Catch ex As Exception
             MessageBox.Show("Fehler beim Import aus Excel" & ex.Message, "Excel Import ...", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the library database as a serialized DataSet (PartFillList reads it back with
+    ''' DataSet.ReadXml). The new XML goes to a separate file first; the old file is deleted only
+    ''' after that file is complete, and is then replaced by it.
+    ''' </summary>
+    Private Sub BibliothekSpeichern()
+        Dim strTmpPfad As String = _myCfg.Bib.BibliotheksPfad & ".tmp"
+        Dim myIPartStandardDBsFile As New FileStream(strTmpPfad, FileMode.Create)
+        Try
+            Dim myIPartStandardDBsSerializer As New XmlSerializer(GetType(DataSet))
+            myIPartStandardDBsSerializer.Serialize(myIPartStandardDBsFile, _myEditDataSet)
+        Finally
+            myIPartStandardDBsFile.Close()
+        End Try
+        If File.Exists(_myCfg.Bib.BibliotheksPfad) Then
+            File.Delete(_myCfg.Bib.BibliotheksPfad)
+        End If
+        File.Move(strTmpPfad, _myCfg.Bib.BibliotheksPfad)
     End Sub
 #End Region
 

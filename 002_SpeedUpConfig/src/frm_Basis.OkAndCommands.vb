@@ -287,23 +287,7 @@ Partial Public Class frm_Basis
                 If oFi.IsReadOnly Then
                     MessageBox.Show("Die Bibliotheks DB  :  " & _myCfg.Bib.BibliotheksPfad & " ist schreibgeschützt ! " & vbNewLine & vbNewLine & "Änderungen wurden nicht gesichert", "Hinweis ...", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    ' The new XML is written to a separate file first. The old file is deleted
-                    ' only after that file is complete, and is then replaced by it.
-                    Dim strTmpPfad As String = _myCfg.Bib.BibliotheksPfad & ".tmp"
-
-                    ' Written as a serialized DataSet; PartFillList reads it back with
-                    ' DataSet.ReadXml.
-                    Dim writer As New System.Xml.Serialization.XmlSerializer(GetType(DataSet))
-                    Dim wfile As New System.IO.FileStream(strTmpPfad, IO.FileMode.Create)
-                    Try
-                        writer.Serialize(wfile, _myEditDataSet)
-                    Finally
-                        wfile.Close()
-                    End Try
-                    If File.Exists(_myCfg.Bib.BibliotheksPfad) Then
-                        File.Delete(_myCfg.Bib.BibliotheksPfad)
-                    End If
-                    File.Move(strTmpPfad, _myCfg.Bib.BibliotheksPfad)
+                    BibliothekSpeichern()
                 End If
 
             End If
