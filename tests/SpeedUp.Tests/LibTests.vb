@@ -19,6 +19,22 @@ Public Class LibTests
         Dim oNeu As New myCfgCls(eDeploy.RunNormal)
         Assert.True(oNeu.Inv.PdfMode)
         Assert.Equal("D:\Export", oNeu.Job.Inv_ExportRoot)
+
+        ' A read-only file: a message, and the change waits for the next save.
+        oNeu.Inv.PdfMode = False
+        File.SetAttributes(cFile, FileAttributes.ReadOnly)
+        Assert.Single(Dialogs.Answer(AddressOf oNeu.save))
+        File.SetAttributes(cFile, FileAttributes.Normal)
+        oNeu.save()
+        Assert.False(New myCfgCls(eDeploy.RunNormal).Inv.PdfMode)
+
+        ' A table the file lacks: a message, then no rows. No library record: the built-in defaults.
+        oNeu.Cfg_Table_Del(myCnvCfgCls.Name.Border)
+        Assert.Single(Dialogs.Answer(Sub() Assert.Empty(oNeu.Cnv.Border)))
+        oNeu.Cfg_Table_Del(myBiBoCfgCls.Name.Basis)
+        oNeu.Dirty = True
+        oNeu.save()
+        Assert.Equal("c:\Temp\SpeedUp.Bib0.xml", New myCfgCls(eDeploy.RunNormal).Bib.BibliotheksPfad)
     End Sub
 
     <Fact>

@@ -1184,8 +1184,8 @@ Namespace myLib
         Private ReadOnly _cHelp(60) As String
 
         ''' <summary>
-        ''' If there is no Basis table, slots hold "-", which has length 1. The getters below then
-        ''' return "-" instead of their built-in defaults.
+        ''' If there is no Basis table, slots hold "", so the getters below return their built-in
+        ''' defaults.
         ''' </summary>
         Public Sub New(ByVal oParent As myCfgCls)
             _Parent = oParent
@@ -1194,7 +1194,7 @@ Namespace myLib
                 _cHelp = _aWerte(0)
             Else
                 For I As Long = 0 To _cHelp.Count - 1
-                    _cHelp(I) = "-"
+                    _cHelp(I) = ""
                 Next
                 _aWerte = New ArrayList
                 _aWerte.Add(_cHelp)

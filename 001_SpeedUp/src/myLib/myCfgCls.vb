@@ -103,10 +103,9 @@ Public Class myCfgCls
             ' The schema is written inline so column types and table layout survive the next
             ' ReadXml.
             _datSet.WriteXml(FullXmlFileName, XmlWriteMode.WriteSchema)
+            ' Cleared only once written, so the changes of a read-only file wait for a later save().
+            _Dirty = False
         End If
-        ' The flag is cleared even when the read-only branch wrote nothing, so a later save()
-        ' skips those changes unless Dirty is set again.
-        _Dirty = False
 
     End Sub
     Public Sub WriteXmlArray(ByVal cTable As String, ByVal aWerte As ArrayList)
@@ -227,6 +226,7 @@ Public Class myCfgCls
 
         If _datSet.Tables.Contains(cTable) = False Then
             MessageBox.Show("Tabelle : " & cTable & " nicht gefunden !", "ReadXmlArray3", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return New ArrayList
         End If
 
         ReadXmlArray2 = New ArrayList
@@ -256,6 +256,7 @@ Public Class myCfgCls
 
         If _datSet.Tables.Contains(cTable) = False Then
             MessageBox.Show("Tabelle : " & cTable & " nicht gefunden !", "ReadXmlArray3", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return New ArrayList
         End If
 
         ReadXmlArray3 = New ArrayList
@@ -286,6 +287,7 @@ Public Class myCfgCls
 
         If _datSet.Tables.Contains(cTable) = False Then
             MessageBox.Show("Tabelle : " & cTable & " nicht gefunden !", "ReadXmlArray4", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return New ArrayList
         End If
 
         ReadXmlArray4 = New ArrayList
