@@ -251,19 +251,8 @@ Partial Public Class frm_Basis
                 _myCfg.Inv.DisCmdList = _DisAllCmdList
             End If
 
-            Dim myFi As New FileInfo(_myCfg.FullXmlFileName)
-
-            ' A read-only config file is never written; the user only gets a message.
-            If myFi.IsReadOnly Then
-                MessageBox.Show("Die Konfigdatei : " & _myCfg.FullXmlFileName & " ist schreibgeschützt ! " & vbNewLine & vbNewLine & "Änderungen wurden nicht gesichert", "Hinweis ...", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Else
-                ' Save runs only when the config reports changes.
-                If _myCfg.Dirty Then
-                    _myCfg.save()
-                End If
-            End If
-
-            ' The library database is written only when iPart mode is set in the config.
+            ' In iPart mode the library fields are taken over before the configuration is saved, and
+            ' the library database is written after it.
             If _myCfg.Inv.iPartMode Then
 
                 _myCfg.Inv.iPartMode = cb_modiParts.Checked
@@ -282,6 +271,22 @@ Partial Public Class frm_Basis
                 _myCfg.Bib.DefNormKopf = tb_NormKopf.Text
 
                 _myCfg.Bib.DefBiboKopf = tb_BiboKopf.Text
+
+            End If
+
+            Dim myFi As New FileInfo(_myCfg.FullXmlFileName)
+
+            ' A read-only config file is never written; the user only gets a message.
+            If myFi.IsReadOnly Then
+                MessageBox.Show("Die Konfigdatei : " & _myCfg.FullXmlFileName & " ist schreibgeschützt ! " & vbNewLine & vbNewLine & "Änderungen wurden nicht gesichert", "Hinweis ...", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                ' Save runs only when the config reports changes.
+                If _myCfg.Dirty Then
+                    _myCfg.save()
+                End If
+            End If
+
+            If _myCfg.Inv.iPartMode Then
 
                 Dim oFi As New FileInfo(_myCfg.Bib.BibliotheksPfad)
                 If oFi.IsReadOnly Then

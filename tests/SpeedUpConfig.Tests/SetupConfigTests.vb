@@ -158,6 +158,10 @@ Public Class SetupConfigTests
 
         Prozess(NameOf(BefehleSchritte), cFile)
         Assert.Equal({"DrawingNewCmd"}, New myCfgCls(eDeploy.RunNormal).Inv.DisCmdList.Cast(Of String)())
+
+        ' OK while the list is not shown keeps it.
+        Prozess(NameOf(Ok), cFile)
+        Assert.Equal({"DrawingNewCmd"}, New myCfgCls(eDeploy.RunNormal).Inv.DisCmdList.Cast(Of String)())
     End Sub
 
     Private Shared Sub BefehleSchritte(frm As frm_Basis)
@@ -284,6 +288,17 @@ Public Class SetupConfigTests
         ds.ReadXml(cDb)
         Dim oRow = ds.Tables(0).Rows.Cast(Of DataRow)().Single()
         Assert.Equal({"Buchse.ipt", "", "Buchse DIN", "S235"}, {oRow("MUTTER_NAME"), oRow("MUTTER_PFAD"), oRow("KOPF"), oRow("COL01")})
+
+        ' A search typed and Enter pressed (OK without leaving the box) is stored too.
+        Prozess(NameOf(BibliothekOk), cFile)
+        Assert.Equal("KOPF like '%#SUCHE#%'", New myCfgCls(eDeploy.RunNormal).Bib.SearchInv)
+    End Sub
+
+    Private Shared Sub BibliothekOk(frm As frm_Basis)
+        Auslösen(frm.cb_modiParts)
+        Eingeben(frm.tb_BibliotheksPfad, Path.Combine(Path.GetDirectoryName(MyTools.UserValueLoad(myCfgCls.RegKeyName, "")), "iParts.xml"))
+        frm.tb_SearchInv.Text = "KOPF like '%#SUCHE#%'"
+        Auslösen(frm.bt_Ok)
     End Sub
 
 #End Region
