@@ -406,8 +406,9 @@ Namespace myInvLib
 
 
         ''' <summary>
-        ''' Converts to centimetres: 25 "mm" gives 2.5 and 1.2 "m" gives 120. Any other unit string,
-        ''' including "in", "grd", "oE" or Nothing, returns nwert unchanged.
+        ''' Converts to internal units: 25 "mm" gives 2.5 and 1.2 "m" gives 120 (centimetres), 1 "in"
+        ''' gives 2.54 and 180 "grd" gives Pi (radians). Any other unit string, including "oE" or
+        ''' Nothing, returns nwert unchanged.
         ''' </summary>
         Public Function Eh_2_Cm(ByVal nwert As Double, ByVal cEh As String) As Double
 
@@ -420,13 +421,17 @@ Namespace myInvLib
                     Eh_2_Cm = nwert
                 Case "m"
                     Eh_2_Cm = nwert * 100
+                Case "in"
+                    Eh_2_Cm = nwert * 2.54
+                Case "grd"
+                    Eh_2_Cm = nwert * Math.PI / 180
 
             End Select
         End Function
 
         ''' <summary>
         ''' This is the inverse of Eh_2_Cm: 2.5 with "mm" gives 25 and 120 with "m" gives 1.2. Any
-        ''' other unit returns nwert unchanged.
+        ''' other unit than mm, cm, m, in and grd returns nwert unchanged.
         ''' </summary>
         Public Function Cm_2_Eh(ByVal nwert As Double, ByVal cEh As String) As Double
 
@@ -439,6 +444,10 @@ Namespace myInvLib
                     Cm_2_Eh = nwert
                 Case "m"
                     Cm_2_Eh = (nwert / 100)
+                Case "in"
+                    Cm_2_Eh = nwert / 2.54
+                Case "grd"
+                    Cm_2_Eh = nwert * 180 / Math.PI
             End Select
         End Function
 
@@ -610,6 +619,10 @@ Namespace myInvLib
                         Cm_2_Eh = nwert
                     Case "m"
                         Cm_2_Eh = (nwert / 100)
+                    Case "in"
+                        Cm_2_Eh = nwert / 2.54
+                    Case "grd"
+                        Cm_2_Eh = nwert * 180 / Math.PI
                 End Select
             End Function
 
@@ -796,6 +809,10 @@ Namespace myInvLib
                         Cm_2_Eh = nwert
                     Case "m"
                         Cm_2_Eh = (nwert / 100)
+                    Case "in"
+                        Cm_2_Eh = nwert / 2.54
+                    Case "grd"
+                        Cm_2_Eh = nwert * 180 / Math.PI
                 End Select
             End Function
 
@@ -932,6 +949,10 @@ Namespace myInvLib
                         Cm_2_Eh = nwert
                     Case "m"
                         Cm_2_Eh = (nwert / 100)
+                    Case "in"
+                        Cm_2_Eh = nwert / 2.54
+                    Case "grd"
+                        Cm_2_Eh = nwert * 180 / Math.PI
                 End Select
             End Function
 

@@ -137,8 +137,9 @@ Public Class ParaCls
         End Sub
 
         ''' <summary>
-        ''' Converts from centimetres to the given unit. For example, 3 cm gives 30 for "mm" and
-        ''' 0.03 for "m". Any other unit, such as "in" or an angle unit, is returned unchanged.
+        ''' Converts from internal units (centimetres, radians) to the given unit. For example, 3 cm
+        ''' gives 30 for "mm" and 0.03 for "m"; "in" gives inches and "grd" degrees. Any other unit
+        ''' is returned unchanged.
         ''' </summary>
         Public Function Cm_2_Eh(nwert As Double, cEh As String) As Double
             Dim nWertZurück As Double = nwert
@@ -149,6 +150,10 @@ Public Class ParaCls
                     nWertZurück = nwert
                 Case "m"
                     nWertZurück = nwert / 100
+                Case "in"
+                    nWertZurück = nwert / 2.54
+                Case "grd"
+                    nWertZurück = nwert * 180 / Math.PI
             End Select
             Return nWertZurück
         End Function
@@ -315,6 +320,10 @@ Public Class ParaCls
                     nWertZurück = nwert
                 Case "m"
                     nWertZurück = nwert / 100
+                Case "in"
+                    nWertZurück = nwert / 2.54
+                Case "grd"
+                    nWertZurück = nwert * 180 / Math.PI
 
             End Select
             Return nWertZurück
@@ -437,6 +446,10 @@ Public Class ParaCls
                     nWertZurück = nwert
                 Case "m"
                     nWertZurück = nwert / 100
+                Case "in"
+                    nWertZurück = nwert / 2.54
+                Case "grd"
+                    nWertZurück = nwert * 180 / Math.PI
 
             End Select
             Return nWertZurück
@@ -803,8 +816,8 @@ Public Class ParaCls
     End Function
 
     ''' <summary>
-    ''' Inverse of Cm_2_Eh. For example, 25 mm gives 2.5 and 0.4 m gives 40. Units other than mm, cm
-    ''' and m are passed through unchanged.
+    ''' Inverse of Cm_2_Eh. For example, 25 mm gives 2.5 and 0.4 m gives 40. Units other than mm, cm,
+    ''' m, in and grd are passed through unchanged.
     ''' </summary>
     Public Function Eh_2_Cm(nwert As Double, cEh As String) As Double
         Dim nWertZurück As Double = nwert
@@ -815,6 +828,10 @@ Public Class ParaCls
                 nWertZurück = nwert
             Case "m"
                 nWertZurück = nwert * 100
+            Case "in"
+                nWertZurück = nwert * 2.54
+            Case "grd"
+                nWertZurück = nwert * Math.PI / 180
         End Select
         Return nWertZurück
     End Function
@@ -828,6 +845,10 @@ Public Class ParaCls
                 nWertZurück = nwert
             Case "m"
                 nWertZurück = nwert / 100
+            Case "in"
+                nWertZurück = nwert / 2.54
+            Case "grd"
+                nWertZurück = nwert * 180 / Math.PI
 
         End Select
         Return nWertZurück
