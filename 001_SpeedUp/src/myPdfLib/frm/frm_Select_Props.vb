@@ -173,6 +173,10 @@ Public Class frm_Select_Props
             End If
         Next
 
+        _myCfg.Dirty = True
+        _myCfg.WriteXmlArray("PDF_PROPERTY", aFlt)
+        _myCfg.WriteXmlArray("PDF_COL", aCol)
+        _myCfg.WriteXmlArray("PDF_SORT", aSrt)
         Me.Hide()
 
     End Sub
