@@ -731,9 +731,9 @@ Namespace myInvLib
 #Region "Export XLS / CSV"
     Private Sub PublishXLS(cModus As String)
 
-      ' For a ".csv.zip" target, the lists are written as CSV files under the name without ".zip"
+      ' For a ".csv.zip" or ".xls.zip" target, the lists are written under the name without ".zip"
       ' and then zipped into the target. For example, "a.csv.zip" gives "a.csv".
-      Dim cAktFile As String = _cZielFile.Replace(".csv.zip", ".csv")
+      Dim cAktFile As String = _cZielFile.Replace(".csv.zip", ".csv").Replace(".xls.zip", ".xls")
       Dim cName As String
       Dim cNameSheet As String
       Dim cNameTarget As String
